@@ -24,13 +24,13 @@ Partial Public Class frmMain
 
 #Region "フォーム"
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' 初期処理
         Initialize()
 
     End Sub
 
-    Private Sub Form1_Move(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Form1_Move(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Move
         chkRankingView.Refresh()
 
     End Sub

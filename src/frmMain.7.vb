@@ -105,7 +105,7 @@ Partial Public Class frmMain
         Me.pctRankingGraph.Refresh()
     End Sub
 
-    Private Sub Form1_Resize(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub Form1_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize
         Me.pctRankingGraph.Refresh()
     End Sub
 
