@@ -96,8 +96,8 @@ Partial Public Class frmMain
     ''' Saved whenever validation passes after leaving the box. An empty ID is written as is.
     ''' </summary>
     Private Sub txtPlayerID_Validated(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtPlayerID.Validated
-        ' The player ID goes to section "LunaticRaveIRmemo PE", but the update flags go to
-        ' "nazoIRmemo PE". Whatever reads them back must use the same section names.
+        ' The player ID and the update flags go to section "LunaticRaveIRmemo PE". Whatever reads
+        ' them back must use the same section name.
         IniFileHandler.WritePrivateProfileString(
                 "LunaticRaveIRmemo PE",
                 "PlayerID",
@@ -194,13 +194,13 @@ Partial Public Class frmMain
         mnuAlwaysRankingUpdate.Checked = Not mnuAlwaysRankingUpdate.Checked
         If mnuAlwaysRankingUpdate.Checked Then
             IniFileHandler.WritePrivateProfileString(
-                "nazoIRmemo PE",
+                "LunaticRaveIRmemo PE",
                 "AlwaysRankingUpdate",
                 CStr(1),
                 GetAppPath() & IniFileName)
         Else
             IniFileHandler.WritePrivateProfileString(
-                "nazoIRmemo PE",
+                "LunaticRaveIRmemo PE",
                 "AlwaysRankingUpdate",
                 CStr(0),
                 GetAppPath() & IniFileName)
@@ -214,13 +214,13 @@ Partial Public Class frmMain
 
         If mnuAlwaysMyRankingUpdate.Checked Then
             IniFileHandler.WritePrivateProfileString(
-                "nazoIRmemo PE",
+                "LunaticRaveIRmemo PE",
                 "AlwaysMyRankingUpdate",
                 CStr(1),
                 GetAppPath() & IniFileName)
         Else
             IniFileHandler.WritePrivateProfileString(
-                "nazoIRmemo PE",
+                "LunaticRaveIRmemo PE",
                 "AlwaysMyRankingUpdate",
                 CStr(0),
                 GetAppPath() & IniFileName)
@@ -439,6 +439,19 @@ Partial Public Class frmMain
             ' radioViewRivalGraph3 is checked.
             pctRankingGraph.Refresh()
         End If
+
+    End Sub
+
+    ' マウスボタンを押した時の処理
+    Private Sub pctRankingGraph_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles pctRankingGraph.MouseDown
+        Select Case e.Button
+            ' The middle button starts a plot drag. The base is kept in screen coordinates, less
+            ' the current offset, so the plot continues from where it is.
+            Case MouseButtons.Middle
+                ' プロットドラッグ
+                m_bPlotDrag = True
+                m_pntPlotBase = Me.pctRankingGraph.PointToScreen(New Point(e.X, e.Y)) - CType(m_pntPlot, Size)
+        End Select
 
     End Sub
 

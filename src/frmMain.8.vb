@@ -293,8 +293,8 @@ Partial Public Class frmMain
 
             If Not IsVsRival Then
                 '通常モード
-                m_MyScoreStatus.Clear([Global].ClearToNumber(rMyScore.clear)) += 1
-                m_MyScoreStatus.Rank([Global].RankToNumber(rMyScore.rank)) += 1
+                m_MyScoreStatus.Clear(rMyScore.clear) += 1
+                m_MyScoreStatus.Rank(rMyScore.rank) += 1
             Else
                 '対戦モード
                 For Each rivalStatus As VsRivalStatus In m_VsRivalStatus

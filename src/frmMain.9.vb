@@ -123,7 +123,6 @@ Partial Public Class frmMain
                 Next
 
                 If intCurrentRow > 0 Then
-                    RivalScore.clear = CType("RivalAverage", Integer)
                     ' CType from Double to Integer rounds half to even. For example, exscore
                     ' totals of 2001 over 2 rivals give 1000.5, which becomes 1000, while 2003
                     ' over 2 gives 1002.

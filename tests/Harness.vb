@@ -1,0 +1,155 @@
+Imports System.Net
+Imports System.Reflection
+Imports System.Text
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Starts frmMain as the program does, in a fresh folder holding the shipped bms_data, and
+''' serves IR and difficulty-table pages from a local listener.
+''' </summary>
+Module Harness
+    Public ReadOnly SJis As Encoding = Encoding.GetEncoding(932)
+    Public ReadOnly AppDir As String = frmMain.GetAppPath()
+    Public ReadOnly IniPath As String = Path.Combine(AppDir, "config.ini")
+    Public ReadOnly Settings As Global.LunaticRaveIRmemoPE.My.MySettings = Global.LunaticRaveIRmemoPE.My.MySettings.Default
+
+    ''' <summary>A new working folder with the shipped bms_data, and no config.ini.</summary>
+    Sub NewWorkDir()
+        Dim dir = Path.Combine(Path.GetTempPath(), "lrmemo-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(dir)
+        Microsoft.VisualBasic.FileIO.FileSystem.CopyDirectory(Path.Combine(AppDir, "bms_data"), Path.Combine(dir, "bms_data"))
+        Environment.CurrentDirectory = dir
+        File.Delete(IniPath)
+    End Sub
+
+    Function StartForm() As frmMain
+        Dim f As New frmMain()
+        f.Show()
+        Application.DoEvents()
+        Return f
+    End Function
+
+    Function StartFresh() As frmMain
+        NewWorkDir()
+        Return StartForm()
+    End Function
+
+    Function Restart(ByVal f As frmMain) As frmMain
+        f.Close()
+        f.Dispose()
+        Return StartForm()
+    End Function
+
+    Function Ini() As String
+        Return File.ReadAllText(IniPath)
+    End Function
+
+    Sub WriteSJis(ByVal file As String, ByVal text As String)
+        IO.File.WriteAllText(file, text, SJis)
+    End Sub
+
+    ''' <summary>A table's list file: "hash TAB title" lines.</summary>
+    Sub WriteTable(ByVal level As Integer, ParamArray songs As String())
+        Dim text As New StringBuilder
+        For i = 0 To songs.Length - 1 Step 2
+            text.Append(songs(i) & vbTab & songs(i + 1) & vbCrLf)
+        Next
+        WriteSJis("bms_data/group_1/" & level & ".dat", text.ToString())
+    End Sub
+
+    ''' <summary>An IR ranking page; each row is a cache line: rank,player,exscore,rate,clear,combo,pgreat,great,good,bad,poor,random,comment.</summary>
+    Function RankingPage(ParamArray rows As String()) As String
+        Dim names = {"rank", "player", "exscore", "rate", "clear", "combo", "pgreat", "great", "good", "bad", "poor", "random", "comment"}
+        Dim page As New StringBuilder("<html><body>" & vbLf)
+        For Each row In rows
+            Dim v = row.Split(","c)
+            page.Append("<score>" & vbLf)
+            For i = 0 To names.Length - 1
+                page.Append("<" & names(i) & ">" & v(i) & "</" & names(i) & ">" & vbLf)
+            Next
+            page.Append("</score>" & vbLf)
+        Next
+        Return page.Append("</body></html>" & vbLf).ToString()
+    End Function
+
+    Function Cell(ByVal grid As DataGrid, ByVal row As Integer, ByVal col As Integer) As Object
+        Return grid.Item(row, col)
+    End Function
+
+    ''' <summary>Raises a control's event through its protected On... method, as the window system does.</summary>
+    Sub Raise(ByVal target As Object, ByVal method As String, ByVal e As EventArgs)
+        target.GetType().GetMethod(method, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public, Nothing, {e.GetType()}, Nothing).Invoke(target, {e})
+    End Sub
+
+    Function Field(ByVal target As Object, ByVal name As String) As Object
+        Return GetType(frmMain).GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(target)
+    End Function
+
+    ''' <summary>Runs the action on the next modal dialog of the given type once it is shown.</summary>
+    Sub OnDialog(Of T As Form)(ByVal action As Action(Of T))
+        Dim timer As New Timer With {.Interval = 50}
+        AddHandler timer.Tick,
+            Sub()
+                For Each open As Form In Application.OpenForms
+                    If TypeOf open Is T AndAlso open.Visible Then
+                        timer.Stop()
+                        timer.Dispose()
+                        action(DirectCast(open, T))
+                        Return
+                    End If
+                Next
+            End Sub
+        timer.Start()
+    End Sub
+End Module
+
+''' <summary>A local HTTP listener standing in for the IR and the difficulty-table page.</summary>
+Class PageServer
+    Implements IDisposable
+
+    Public ReadOnly Pages As New Dictionary(Of String, String)
+    Public Requests As Integer
+    Private ReadOnly listener As New HttpListener
+    Public ReadOnly Root As String
+
+    Sub New()
+        Dim probe As New Sockets.TcpListener(IPAddress.Loopback, 0)
+        probe.Start()
+        Dim port = CType(probe.LocalEndpoint, IPEndPoint).Port
+        probe.Stop()
+        Root = "http://127.0.0.1:" & port & "/"
+        listener.Prefixes.Add(Root)
+        listener.Start()
+        listener.BeginGetContext(AddressOf Answer, Nothing)
+        Settings.LunaticRaveIR = Root & "ir/"
+        Settings.LunaticRaveIR2 = ".html?player="
+        Settings.難易度表 = Root & "table.html"
+    End Sub
+
+    Private Sub Answer(ByVal result As IAsyncResult)
+        Dim context As HttpListenerContext
+        Try
+            context = listener.EndGetContext(result)
+            listener.BeginGetContext(AddressOf Answer, Nothing)
+        Catch ex As Exception
+            Return
+        End Try
+        Threading.Interlocked.Increment(Requests)
+        Dim body As String = Nothing
+        Dim found = Pages.TryGetValue(context.Request.Url.AbsolutePath.TrimStart("/"c), body)
+        context.Response.StatusCode = If(found, 200, 404)
+        Dim bytes = SJis.GetBytes(If(body, ""))
+        context.Response.OutputStream.Write(bytes, 0, bytes.Length)
+        context.Response.Close()
+    End Sub
+
+    ''' <summary>Serves the ranking page of one chart.</summary>
+    Sub Chart(ByVal hash As String, ParamArray rows As String())
+        Pages("ir/" & hash & ".html") = RankingPage(rows)
+    End Sub
+
+    Sub Dispose() Implements IDisposable.Dispose
+        listener.Close()
+    End Sub
+End Class
