@@ -185,7 +185,11 @@ Partial Public Class frmMain
     ''' </summary>
     Protected Const ListFileName As String = "group.dat"
     Protected Const NewListFileName As String = "BmsList.dat"
-    Protected Const RankingScoreDir As String = "bms_data\\ranking_score\\"
+    ''' <summary>
+    ''' Forward slashes, since File.Exists checks the cache files under this folder and Mono maps
+    ''' no backslashes there; Windows takes either.
+    ''' </summary>
+    Protected Const RankingScoreDir As String = "bms_data/ranking_score/"
     ''' <summary>
     ''' This name begins with a separator, unlike the other names here.
     ''' </summary>

@@ -153,3 +153,35 @@ Class PageServer
         listener.Close()
     End Sub
 End Class
+
+''' <summary>Charts and a player shared by the tests of the score and ranking views.</summary>
+Module Charts
+    Public ReadOnly H1 As New String("a"c, 32)
+    Public ReadOnly H2 As New String("b"c, 32)
+
+    ''' <summary>Serves H1 and H2, lists both in table ★1, starts the form with player alice and selects ★1.</summary>
+    Function ShowStarOne(ByVal server As PageServer, Optional ByVal player As String = "alice") As frmMain
+        server.Chart(H1, "5,erin,1500,75,5,900,650,200,50,5,5,0,", "4,alice,1300,65,3,700,550,200,100,10,20,1,nice", "2,bob,1000,50,2,300,400,200,150,50,80,0,")
+        server.Chart(H2, "6,alice,1800,90,4,999,850,100,20,5,5,0,", "3,carol,1200,60,1,400,500,200,100,40,60,2,")
+        NewWorkDir()
+        WriteTable(1, H1, "Song One", H2, "Song Two")
+        Dim f = StartForm()
+        f.txtPlayerID.Text = player
+        SelectTable(f, 1)
+        Return f
+    End Function
+
+    ''' <summary>Selects a node under the first group: 0 is "*All", then the tables.</summary>
+    Sub SelectTable(ByVal f As frmMain, ByVal index As Integer)
+        f.TreeBmsGroupList.SelectedNode = f.TreeBmsGroupList.Nodes(0).Nodes(index)
+        Application.DoEvents()
+    End Sub
+
+    Function ScoreRow(ByVal f As frmMain, ByVal row As Integer, ByVal column As String) As Object
+        Return f.tblScore.Rows(row)(column)
+    End Function
+
+    Function Num(ByVal f As frmMain, ByVal row As Integer, ByVal column As String) As Integer
+        Return CInt(f.tblScore.Rows(row)(column))
+    End Function
+End Module
