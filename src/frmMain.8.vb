@@ -393,6 +393,9 @@ Partial Public Class frmMain
             Me.pnlRival.Visible = True
         End If
 
+        ' Mono's DataGrid cannot move its current row while rows are added to a bound, empty list,
+        ' so the grid is unbound while the list is filled.
+        DataGrid1.DataSource = Nothing
         If TreeBmsGroupList.SelectedNode IsNot Nothing Then
             If TreeBmsGroupList.SelectedNode.Parent IsNot Nothing Then  '[No Group]以外がスタート
                 If TreeBmsGroupList.SelectedNode.Tag = "All" Then
@@ -431,6 +434,7 @@ Partial Public Class frmMain
                 End If
             End If
         End If
+        DataGrid1.DataSource = dvMyScore
 
         If Me.radioViewMyView1.Checked Then  'Myスコア
             ' Total sums clear indices 0 to 5 only, the six states listed below.

@@ -319,8 +319,11 @@ Partial Public Class frmMain
             lblState.Text = "Reading"
             lblState.Refresh()
             '表示の実行
+            ' Unbound while filled, as the score list is in ScoreViewDraw.
+            DataGrid3.DataSource = Nothing
             DataSet2.Tables(0).Clear()
             Dim Ranking As Integer = RankingView(strLRHash, DataSet2, BoolRankingUpdate)
+            DataGrid3.DataSource = dvRanking
             ' Column 2 of the selected row supplies the title shown before the player's place.
             DataGrid3.CaptionText = CType(DataGrid1.Item(DataGrid1.CurrentRowIndex, 2) & " - ID別トップランキング中 " & Ranking & "位", String)
             lblState.Text = "Read OK"
