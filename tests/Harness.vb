@@ -165,6 +165,7 @@ Module Charts
         server.Chart(H2, "6,alice,1800,90,4,999,850,100,20,5,5,0,", "3,carol,1200,60,1,400,500,200,100,40,60,2,")
         NewWorkDir()
         WriteTable(1, H1, "Song One", H2, "Song Two")
+        WriteSJis("bms_data/totalnotes.dat", H1 & ",1000" & vbCrLf & H2 & ",1000" & vbCrLf)
         Dim f = StartForm()
         f.txtPlayerID.Text = player
         SelectTable(f, 1)
