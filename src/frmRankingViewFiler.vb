@@ -10,8 +10,9 @@ Public Class frmRankingViewFiler
     End Sub
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
-        ' Hiding the form ends ShowDialog, and callers then read bResult.
-        Me.Hide()
+        ' Closing the form ends ShowDialog and, under Mono too, enables its owner again. A dialog
+        ' is not disposed by Close, so callers then read bResult.
+        Me.Close()
         bResult = True
         If IsNumeric(txtRANK.Text) = True Then
             ' CInt rounds decimals to even, so 2.5 gives 2.
@@ -50,7 +51,7 @@ Public Class frmRankingViewFiler
     End Sub
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
-        Me.Hide()
+        Me.Close()
         bResult = False
     End Sub
 End Class

@@ -13,7 +13,7 @@ Public Class frmRivalMrg
     End Sub
 
     ''' <summary>
-    ''' The form is hidden, not closed, so the caller can read IsOK afterwards.
+    ''' Closing a dialog hides it without disposing it, so the caller can read IsOK afterwards.
     ''' </summary>
     Protected m_OK As Boolean = False
     Public Function IsOK() As Boolean
@@ -37,7 +37,7 @@ Public Class frmRivalMrg
     End Sub
 
     Private Sub btnApply_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnApply.Click
-        Me.Hide()
+        Me.Close()
 
         DataSet_RivalMng.WriteXml([Global].RivalXml)
         ' Set only after WriteXml returns, so a failed write leaves IsOK False.
@@ -45,7 +45,7 @@ Public Class frmRivalMrg
     End Sub
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
-        Me.Hide()
+        Me.Close()
         m_OK = False
     End Sub
 End Class

@@ -26,12 +26,15 @@ Public Class RivalTests
             Assert.Equal({"bob", "dave"}, RivalButtons(f))
 
             Dim saved = File.ReadAllText("Rival.xml")
+            Dim canceled = False
             OnDialog(Of frmRivalMrg)(
                 Sub(d)
                     d.DataTable_RivalMng.Rows.Add("erin", True)
                     d.btnCancel.PerformClick()
+                    canceled = True
                 End Sub)
             f.btnRivalMng.PerformClick()
+            Assert.True(canceled)
             Assert.Equal(saved, File.ReadAllText("Rival.xml"))
             Assert.Equal({"bob", "dave"}, RivalButtons(f))
         End Using
