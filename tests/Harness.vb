@@ -158,6 +158,10 @@ End Class
 Module Charts
     Public ReadOnly H1 As New String("a"c, 32)
     Public ReadOnly H2 As New String("b"c, 32)
+    Public ReadOnly H3 As New String("c"c, 32)
+    Public ReadOnly H4 As New String("d"c, 32)
+    Public ReadOnly H5 As New String("e"c, 32)
+    Public ReadOnly H6 As New String("f"c, 32)
 
     ''' <summary>Serves H1 and H2, lists both in table ★1, starts the form with player alice and selects ★1.</summary>
     Function ShowStarOne(ByVal server As PageServer, Optional ByVal player As String = "alice") As frmMain

@@ -10,4 +10,16 @@ Public Class StartTests
             Assert.Contains("RankingViewVisible=1", Ini())
         End Using
     End Sub
+
+    <Fact>
+    Public Sub TheNoteCountTableKeepsTheFirstNonzeroNumberOfEachChart()
+        NewWorkDir()
+        WriteSJis("bms_data/totalnotes.dat", String.Join(vbCrLf, {H1 & ",1000", H2 & ",many", H3 & ",0", H1 & ",500", H4, H5 & ",700,x"}) & vbCrLf)
+        Using f = StartForm()
+            Dim notes = CType(Field(f, "m_TotalNotesHT"), Hashtable)
+            Assert.Equal(2, notes.Count)
+            Assert.Equal(1000, notes(H1))
+            Assert.Equal(700, notes(H5))
+        End Using
+    End Sub
 End Class

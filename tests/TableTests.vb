@@ -13,11 +13,6 @@ Public Class TableTests
         Return File.ReadAllText("bms_data/group_1/" & level & ".dat", SJis)
     End Function
 
-    Private Shared ReadOnly H3 As New String("c"c, 32)
-    Private Shared ReadOnly H4 As New String("d"c, 32)
-    Private Shared ReadOnly H5 As New String("e"c, 32)
-    Private Shared ReadOnly H6 As New String("f"c, 32)
-
     <Fact>
     Public Sub RefreshWritesEachLevelsListFile()
         Using server As New PageServer
