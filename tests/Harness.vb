@@ -73,10 +73,6 @@ Module Harness
         Return page.Append("</body></html>" & vbLf).ToString()
     End Function
 
-    Function Cell(ByVal grid As DataGrid, ByVal row As Integer, ByVal col As Integer) As Object
-        Return grid.Item(row, col)
-    End Function
-
     ''' <summary>Raises a control's event through its protected On... method, as the window system does.</summary>
     Sub Raise(ByVal target As Object, ByVal method As String, ByVal e As EventArgs)
         target.GetType().GetMethod(method, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public, Nothing, {e.GetType()}, Nothing).Invoke(target, {e})
