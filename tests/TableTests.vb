@@ -17,13 +17,13 @@ Public Class TableTests
     Public Sub RefreshWritesEachLevelsListFile()
         Using server As New PageServer
             server.Pages("table.html") = TablePage(
-                Record(1, "★1", "Song One", H1) & Record(2, "★2", "<a href='x'>Song Two</a>", H2) & Record(3, "★1", "Song &quot;Three&quot;", H3) &
+                Record(1, "★1", "Song One", H1) & Record(2, "★2", "<a href='x'>アルファ光線</a>", H2) & Record(3, "★1", "Song &quot;Three&quot;", H3) &
                 Record(4, "★∞", "Song Four", H4) & Record(5, "(^^)", "Song Five", H5) & Record(6, "★?", "Song Six", H6))
             server.Chart(H2, "4,alice,1300,65,3,700,550,200,100,10,20,1,")
             Using f = StartFresh()
                 f.mnuListUpdate.PerformClick()
                 Assert.Equal(H1 & vbTab & "Song One" & vbCrLf & H3 & vbTab & "Song ""Three""" & vbCrLf, ListFile(1))
-                Assert.Equal(H2 & vbTab & "Song Two" & vbCrLf, ListFile(2))
+                Assert.Equal(H2 & vbTab & "アルファ光線" & vbCrLf, ListFile(2))
                 Assert.Equal("", ListFile(3))
                 Assert.Equal(H4 & vbTab & "Song Four" & vbCrLf, ListFile(25))
                 Assert.Equal(H5 & vbTab & "Song Five" & vbCrLf, ListFile(26))
@@ -32,7 +32,7 @@ Public Class TableTests
 
                 f.txtPlayerID.Text = "alice"
                 SelectTable(f, 2)
-                Assert.Equal("Song Two", ScoreRow(f, 0, "player"))
+                Assert.Equal("アルファ光線", ScoreRow(f, 0, "player"))
                 Assert.Equal(1300, Num(f, 0, "exscore"))
             End Using
         End Using
