@@ -237,7 +237,7 @@ Partial Public Class frmMain
         RankingViewDraw(True)
 
         ' 先頭選択
-        If DataGrid3.AllowNavigation Then
+        If DataGrid3.AllowNavigation And dvRanking.Count > 0 Then
             DataGrid3.CurrentRowIndex = 0
         End If
 
@@ -293,6 +293,7 @@ Partial Public Class frmMain
         If RankingViewFilter.bResult And chkScoreView_Filter.Checked Then
             ScoreListFilter(dvMyScore, m_MyScoreFilter, True)
         End If
+        RankingViewFilter.Dispose()
 
     End Sub
 
@@ -326,6 +327,7 @@ Partial Public Class frmMain
         If RankingViewFilter.bResult And chkRankingView_Filter.Checked Then
             ScoreListFilter(dvRanking, m_RankingFilter, True)
         End If
+        RankingViewFilter.Dispose()
 
     End Sub
 
@@ -344,7 +346,7 @@ Partial Public Class frmMain
                 If trav.IsExpanded Then
                     trav.Collapse()
                     trav.SelectedImageIndex = 0
-                    trav.ImageIndex = 1
+                    trav.ImageIndex = 0
                 Else
                     trav.Expand()
                     trav.ImageIndex = 1
@@ -379,6 +381,8 @@ Partial Public Class frmMain
             e.Graphics.FillRectangle(grBrush, 0, 0, 47, 47)
             e.Graphics.DrawImage(chkRankingView.Image, 0, 0, 47, 47)
             e.Graphics.DrawRectangle(pen, 0, 0, 47, 47)
+            pen.Dispose()
+            grBrush.Dispose()
         End If
 
     End Sub

@@ -77,7 +77,7 @@ Partial Public Class frmMain
             End If
 
             ' ランキング選択欄から情報取得
-            If dvRanking.Count > 0 Then
+            If dvRanking.Count > 0 And DataGrid3.CurrentRowIndex >= 0 And DataGrid1.CurrentRowIndex >= 0 Then
                 ' Ranking grid columns are 2 for EX score and 6 to 10 for the five judgement
                 ' counts. With no ranking rows, the previous selection is kept.
                 m_SelectedRankingScore.exscore = DataGrid3.Item(DataGrid3.CurrentRowIndex, 2)
@@ -112,11 +112,11 @@ Partial Public Class frmMain
                     End If
                 End If
 
-                ' When the lookup misses or is not numeric, half the value at row index 1, column
+                ' When the lookup misses or is not numeric, half the value at row index 0, column
                 ' 2 of the ranking grid is used instead. The Double result is rounded into an
                 ' Integer, so 2469 gives 1234.
                 If myedonum = 0 Then
-                    myedonum = CInt(DataGrid3.Item(1, 2)) / 2
+                    myedonum = CInt(DataGrid3.Item(0, 2)) / 2
                 End If
 
                 ' numofnotes is the EX score ceiling drawn as MAX, at two per note, so 1000 notes
@@ -339,7 +339,7 @@ Partial Public Class frmMain
             rect.Height = CInt(256 * m_PlotScale ^ 2)
 
             ' ランキング選択欄から情報取得
-            If dvRanking.Count > 0 Then
+            If dvRanking.Count > 0 And DataGrid3.CurrentRowIndex >= 0 And DataGrid1.CurrentRowIndex >= 0 Then
                 m_SelectedRankingScore.exscore = DataGrid3.Item(DataGrid3.CurrentRowIndex, 2)
                 m_SelectedRankingScore.pgreat = DataGrid3.Item(DataGrid3.CurrentRowIndex, 6)
                 m_SelectedRankingScore.great = DataGrid3.Item(DataGrid3.CurrentRowIndex, 7)
@@ -358,7 +358,7 @@ Partial Public Class frmMain
                 End If
 
                 If myedonum = 0 Then
-                    myedonum = CInt(DataGrid3.Item(1, 2)) / 2
+                    myedonum = CInt(DataGrid3.Item(0, 2)) / 2
                 End If
                 numofnotes = myedonum * 2
 

@@ -84,10 +84,13 @@ Partial Public Class frmMain
 
             g.FillRectangle(rbrush, 3, 6, 6, 16)
             g.FillRectangle(sbrush, 15, 4, 6, 18)
+            rbrush.Dispose()
+            sbrush.Dispose()
         Else
             g.DrawRectangle(pen, 3, 6, 6, 16)
             g.DrawRectangle(pen, 15, 4, 6, 18)
         End If
+        pen.Dispose()
     End Sub
 
 
@@ -371,17 +374,18 @@ Partial Public Class frmMain
         listDatas = New ArrayList()
 
         ' Code page 932 is Shift_JIS. Each line must hold the number, a tab and the name; a line
-        ' without a tab throws when val(1) is read.
+        ' without a tab throws when val(1) is read, and Using still closes the file.
         st = New StreamReader(FileName, System.Text.Encoding.GetEncoding(932))
-        While st.Peek() <> -1
-            line = st.ReadLine()
-            val = line.Split(vbTab)
+        Using st
+            While st.Peek() <> -1
+                line = st.ReadLine()
+                val = line.Split(vbTab)
 
-            listData.No = val(0)
-            listData.Name = val(1)
-            listDatas.Add(listData)
-        End While
-        st.Close()
+                listData.No = val(0)
+                listData.Name = val(1)
+                listDatas.Add(listData)
+            End While
+        End Using
 
         Return listDatas
 
@@ -537,28 +541,30 @@ Partial Public Class frmMain
         BmsScores = New ArrayList()
 
         st = New StreamReader(FileName, System.Text.Encoding.GetEncoding(932))
-        While st.Peek() <> -1
-            line = st.ReadLine()
-            ' The field order matches Save_BmsScore. A comment containing a comma keeps only the
-            ' part before it, and a line with fewer than 13 fields throws.
-            val = line.Split(","c)
-            BmsScore.rank = CInt(val(0))
-            BmsScore.player = val(1)
-            BmsScore.exscore = CInt(val(2))
-            BmsScore.rate = CInt(val(3))
-            BmsScore.clear = CInt(val(4))
-            BmsScore.combo = CInt(val(5))
-            BmsScore.pgreat = CInt(val(6))
-            BmsScore.great = CInt(val(7))
-            BmsScore.good = CInt(val(8))
-            BmsScore.bad = CInt(val(9))
-            BmsScore.poor = CInt(val(10))
-            ' random must be 0 to 255, or CByte throws OverflowException.
-            BmsScore.random = CByte(val(11))
-            BmsScore.comment = val(12)
-            BmsScores.Add(BmsScore)
-        End While
-        st.Close()
+        Using st
+            While st.Peek() <> -1
+                line = st.ReadLine()
+                ' The field order matches Save_BmsScore, which writes commas in the player and the
+                ' comment as &#44;. A line with fewer than 13 fields throws, and Using still
+                ' closes the file.
+                val = line.Split(","c)
+                BmsScore.rank = CInt(val(0))
+                BmsScore.player = val(1).Replace("&#44;", ",")
+                BmsScore.exscore = CInt(val(2))
+                BmsScore.rate = CInt(val(3))
+                BmsScore.clear = CInt(val(4))
+                BmsScore.combo = CInt(val(5))
+                BmsScore.pgreat = CInt(val(6))
+                BmsScore.great = CInt(val(7))
+                BmsScore.good = CInt(val(8))
+                BmsScore.bad = CInt(val(9))
+                BmsScore.poor = CInt(val(10))
+                ' random must be 0 to 255, or CByte throws OverflowException.
+                BmsScore.random = CByte(val(11))
+                BmsScore.comment = val(12).Replace("&#44;", ",")
+                BmsScores.Add(BmsScore)
+            End While
+        End Using
 
         Return BmsScores
 
@@ -568,13 +574,16 @@ Partial Public Class frmMain
         Dim BmsScore As BmsScore
         Dim FreeFileNo As Integer
 
+        ' A failed fetch gives Nothing and leaves the cache as it is.
+        If BmsScores Is Nothing Then Exit Sub
         FreeFileNo = FreeFile()
         FileOpen(FreeFileNo, FileName, OpenMode.Output, OpenAccess.Default, OpenShare.Default, -1)
 
         For Each BmsScore In BmsScores
-            ' BPM is not written; each record is 13 comma-separated fields ending in CRLF.
+            ' BPM is not written; each record is 13 comma-separated fields ending in CRLF. Commas
+            ' in the player and the comment are written as &#44;.
             Print(FreeFileNo, BmsScore.rank & ",")
-            Print(FreeFileNo, BmsScore.player & ",")
+            Print(FreeFileNo, Replace(BmsScore.player, ",", "&#44;") & ",")
             Print(FreeFileNo, BmsScore.exscore & ",")
             Print(FreeFileNo, BmsScore.rate & ",")
             Print(FreeFileNo, BmsScore.clear & ",")
@@ -585,7 +594,7 @@ Partial Public Class frmMain
             Print(FreeFileNo, BmsScore.bad & ",")
             Print(FreeFileNo, BmsScore.poor & ",")
             Print(FreeFileNo, BmsScore.random & ",")
-            Print(FreeFileNo, BmsScore.comment & vbCrLf)
+            Print(FreeFileNo, Replace(BmsScore.comment, ",", "&#44;") & vbCrLf)
         Next
         FileClose(FreeFileNo)
     End Sub

@@ -15,8 +15,7 @@ Partial Public Class frmMain
         Dim i As Integer
         Dim max, min, length As Integer
         ' Any exception, whether from the fetch, a bad line or a failed conversion, ends the whole
-        ' parse. The list is returned with only the records closed so far, and an open record is
-        ' dropped.
+        ' parse and returns Nothing, so no caller saves a partial list over a good cache.
         Try
             strHtml = HttpGet(strUrl, m_cc)
             ' Lines are split on LF only. A trailing CR does no harm because each value ends at
@@ -85,6 +84,7 @@ Partial Public Class frmMain
                 End If
             Next
         Catch e As System.Exception
+            lstScore = Nothing
         End Try
         Return lstScore
     End Function
@@ -263,8 +263,8 @@ Partial Public Class frmMain
             URL = My.Settings.LunaticRaveIR + lstData.No + My.Settings.LunaticRaveIR2 + txtPlayerID.Text
 
             ' Update mode always refetches and overwrites the cache. View mode fetches only when
-            ' no cache file exists. A failed fetch gives an empty list, which is passed to
-            ' Save_BmsScore all the same.
+            ' no cache file exists. A failed fetch gives Nothing, which Save_BmsScore does not
+            ' write.
             If UpdateMode Then  'Update
                 ' Bmsスコアをインターネットから取得する
                 lstScore = LunaticRaveIrToMemory(URL)

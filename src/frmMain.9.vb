@@ -61,7 +61,7 @@ Partial Public Class frmMain
         If UpdateMode Then
             '強制更新なら
             aryRivalScores = LunaticRaveIrToMemory(strHtmlData)
-            ' A forced update always overwrites the cache with whatever was fetched.
+            ' A forced update overwrites the cache with whatever was fetched, unless the fetch failed.
             Save_BmsScore(strRankingScoreDat, aryRivalScores)
         Else
             'キャッシュファイル有無&ソート順の確認
@@ -73,9 +73,10 @@ Partial Public Class frmMain
                 aryRivalScores = LunaticRaveIrToMemory(strHtmlData)
                 ' An empty fetch is not written here, so the next call fetches again instead of
                 ' reading an empty cache.
-                If aryRivalScores.Count > 0 Then Save_BmsScore(strRankingScoreDat, aryRivalScores)
+                If aryRivalScores IsNot Nothing AndAlso aryRivalScores.Count > 0 Then Save_BmsScore(strRankingScoreDat, aryRivalScores)
             End If
         End If
+        If aryRivalScores Is Nothing Then aryRivalScores = New ArrayList
 
         'ライバルのスコアを統合する
         For Each score In aryRivalScores
@@ -147,7 +148,7 @@ Partial Public Class frmMain
 
             Case 4
                 '全員中第1位スコア
-                RivalScore = CType(aryRivalScores(0), BmsScore)
+                If aryRivalScores.Count > 0 Then RivalScore = CType(aryRivalScores(0), BmsScore)
 
             Case 5
                 '全員平均点スコア
@@ -180,7 +181,7 @@ Partial Public Class frmMain
 
             Case 6
                 '全体が全滅している場合
-                RivalScore = CType(aryRivalScores(aryRivalScores.Count - 1), BmsScore)
+                If aryRivalScores.Count > 0 Then RivalScore = CType(aryRivalScores(aryRivalScores.Count - 1), BmsScore)
 
             Case 7
                 '自分より1つ上の記録
@@ -200,7 +201,7 @@ Partial Public Class frmMain
 
                 ' This also fires when the entry found has exscore 0, not only when the player is
                 ' missing.
-                If RivalScore.exscore = 0 Then
+                If RivalScore.exscore = 0 And aryRivalScores.Count > 0 Then
                     '見つからなければ、全体最下位
                     RivalScore = CType(aryRivalScores(aryRivalScores.Count - 1), BmsScore)
                 End If
@@ -221,7 +222,7 @@ Partial Public Class frmMain
                     End If
                 Next
 
-                If RivalScore.exscore = 0 Then
+                If RivalScore.exscore = 0 And aryRivalScores.Count > 0 Then
                     '見つからなければ、全体最下位
                     RivalScore = CType(aryRivalScores(aryRivalScores.Count - 1), BmsScore)
                 End If
@@ -260,6 +261,7 @@ Partial Public Class frmMain
                 Save_BmsScore(strRankingScoreDat, aryMyBestScores)
             End If
         End If
+        If aryMyBestScores Is Nothing Then aryMyBestScores = New ArrayList
 
         For Each myBestscore In aryMyBestScores
             NewRecord = ViewDataSet.Tables(0).NewRow()
@@ -327,7 +329,7 @@ Partial Public Class frmMain
             ' Column 2 of the selected row supplies the title shown before the player's place.
             DataGrid3.CaptionText = CType(DataGrid1.Item(DataGrid1.CurrentRowIndex, 2) & " - ID別トップランキング中 " & Ranking & "位", String)
             lblState.Text = "Read OK"
-            If DataGrid3.AllowNavigation Then DataGrid3.CurrentRowIndex = 0
+            If DataGrid3.AllowNavigation And dvRanking.Count > 0 Then DataGrid3.CurrentRowIndex = 0
             pctRankingGraph.Refresh()       'グラフ描画
         End If
         GC.Collect()

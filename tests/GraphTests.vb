@@ -24,6 +24,26 @@ Public Class GraphTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub ViewsPaintASingleRowRankingWithNoNoteCount()
+        Using server As New PageServer
+            server.Chart(H3, "4,alice,1300,65,3,700,550,200,100,10,20,1,")
+            NewWorkDir()
+            WriteTable(1, H3, "Song Three")
+            Using f = StartForm()
+                f.txtPlayerID.Text = "alice"
+                SelectTable(f, 1)
+                f.chkRankingGraph.Checked = True
+                Raise(f.DataGrid1, "OnClick", EventArgs.Empty)
+                For Each view In {f.radioViewRivalGraph1, f.radioViewRivalGraph3}
+                    view.Checked = True
+                    Paint(f)
+                    Assert.Equal(1300, CType(Field(f, "m_SelectedRankingScore"), BmsScore).exscore)
+                Next
+            End Using
+        End Using
+    End Sub
+
     Private Shared Sub Drag(ByVal pic As PictureBox, ByVal x0 As Integer, ByVal y0 As Integer, ByVal x1 As Integer, ByVal y1 As Integer)
         Raise(pic, "OnMouseDown", New MouseEventArgs(MouseButtons.Middle, 1, x0, y0, 0))
         Raise(pic, "OnMouseMove", New MouseEventArgs(MouseButtons.Middle, 0, x1, y1, 0))

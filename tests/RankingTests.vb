@@ -27,6 +27,19 @@ Public Class RankingTests
             f.btnRankingViewUpdate.PerformClick()
             Assert.Equal(3, f.tblRankingScore.Rows.Count)
             Assert.Equal("dave", f.tblRankingScore.Rows(1)("player"))
+
+            ' Commas in a name or a comment survive the cache; a failed update keeps the cache.
+            server.Pages("ir/" & H2 & ".html") = RankingPage("6,alice,1800,90,4,999,850,100,20,5,5,0,", "5,dave,1500,75,2,400,600,300,100,40,60,2,gg").Replace("dave", "dave, jr").Replace(">gg<", ">gg, wp<")
+            f.btnRankingViewUpdate.PerformClick()
+            server.Pages.Remove("ir/" & H2 & ".html")
+            f.btnRankingViewUpdate.PerformClick()
+            f.DataGrid1.CurrentRowIndex = 0
+            f.DataGrid1.CurrentRowIndex = 1
+            Assert.Equal(2, f.tblRankingScore.Rows.Count)
+            Assert.Equal("dave, jr", f.tblRankingScore.Rows(1)("player"))
+            Assert.Equal(1500, f.tblRankingScore.Rows(1)("exscore"))
+            Assert.Equal("gg, wp", f.tblRankingScore.Rows(1)("comment"))
+            Assert.Equal("", f.tblRankingScore.Rows(0)("comment"))
         End Using
     End Sub
 

@@ -94,4 +94,23 @@ Public Class RivalTests
             End Using
         End Using
     End Sub
+
+    <Fact>
+    Public Sub ModesReadingTheWholeRankingLeaveAnEmptyRankingUnplayed()
+        Using server As New PageServer
+            server.Chart(H1)
+            NewWorkDir()
+            WriteTable(1, H1, "Song One")
+            WriteRivals("bob")
+            Using f = StartForm()
+                f.txtPlayerID.Text = "alice"
+                f.radioViewMyView2.Checked = True
+                SelectTable(f, 1)
+                For Each mode In {4, 6, 7, 8}
+                    f.cmbRivalDiff.SelectedIndex = mode
+                    Assert.True(IsDBNull(ScoreRow(f, 0, "exscore")))
+                Next
+            End Using
+        End Using
+    End Sub
 End Class
