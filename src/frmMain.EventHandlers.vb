@@ -24,13 +24,13 @@ Partial Public Class frmMain
 
 #Region "フォーム"
 
-    Private Sub Form1_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' 初期処理
         Initialize()
 
     End Sub
 
-    Private Sub Form1_Move(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Move
+    Private Sub frmMain_Move(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Move
         chkRankingView.Refresh()
 
     End Sub
@@ -58,7 +58,7 @@ Partial Public Class frmMain
 
     End Sub
 
-    Private Sub TreeBmsGroupList_AfterSelect_2(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles TreeBmsGroupList.AfterSelect
+    Private Sub TreeBmsGroupList_AfterSelect(ByVal sender As Object, ByVal e As System.Windows.Forms.TreeViewEventArgs) Handles TreeBmsGroupList.AfterSelect
         ' Only child nodes redraw the score list. Selecting a top-level node does nothing here.
         If Not (TreeBmsGroupList.SelectedNode.Parent Is Nothing) Then
             ' The update-ranking flag comes from the menu setting, while the Update button always
@@ -189,7 +189,7 @@ Partial Public Class frmMain
     End Sub
 
     ' 全譜面参照ランキング描画
-    Private Sub mnuAlwaysRankingUpdate_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuAlwaysRankingUpdate.Click
+    Private Sub mnuAlwaysRankingUpdate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuAlwaysRankingUpdate.Click
         ' The check mark is toggled by hand, then saved as "1" or "0".
         mnuAlwaysRankingUpdate.Checked = Not mnuAlwaysRankingUpdate.Checked
         If mnuAlwaysRankingUpdate.Checked Then
@@ -280,7 +280,7 @@ Partial Public Class frmMain
 
 
     ' スコアリスト：'カスタム'
-    Private Sub btnScoreView_Filter_Custom_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnScoreView_Filter_Custom.Click
+    Private Sub btnScoreView_Filter_Custom_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnScoreView_Filter_Custom.Click
         Dim RankingViewFilter As New frmRankingViewFiler
 
         ' フィルタ情報の設定
@@ -314,7 +314,7 @@ Partial Public Class frmMain
 
     End Sub
 
-    Private Sub btnRankingView_Filter_Custom_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRankingView_Filter_Custom.Click
+    Private Sub btnRankingView_Filter_Custom_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRankingView_Filter_Custom.Click
         Dim RankingViewFilter As New frmRankingViewFiler
 
         ' フィルタ情報の設定

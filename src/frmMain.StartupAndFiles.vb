@@ -108,7 +108,7 @@ Partial Public Class frmMain
         Me.pctRankingGraph.Refresh()
     End Sub
 
-    Private Sub Form1_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize
+    Private Sub frmMain_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize
         Me.pctRankingGraph.Refresh()
     End Sub
 
@@ -469,7 +469,7 @@ Partial Public Class frmMain
                         radioSelect.Tag = m_VsRivalStatus.Count
 
                         VsRivalStatus.radioSelect = radioSelect
-                        AddHandler VsRivalStatus.radioSelect.CheckedChanged, New System.EventHandler(AddressOf radioRaivals_CheckChenged_Delegate)
+                        AddHandler VsRivalStatus.radioSelect.CheckedChanged, New System.EventHandler(AddressOf radioRivals_CheckedChanged)
                         m_VsRivalStatus.Add(VsRivalStatus)
                     End If
 
@@ -501,7 +501,7 @@ Partial Public Class frmMain
     End Sub
 
 
-    Public Sub radioRaivals_CheckChenged_Delegate(ByVal sender As Object, ByVal e As System.EventArgs)
+    Public Sub radioRivals_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
 
         If sender.Checked = True Then
 

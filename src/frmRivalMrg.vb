@@ -20,7 +20,7 @@ Public Class frmRivalMrg
         Return m_OK
     End Function
 
-    Private Sub DataGrid1_Navigate(ByVal sender As Object, _
+    Private Sub DataGrid_Rival_Navigate(ByVal sender As Object, _
             ByVal ne As System.Windows.Forms.NavigateEventArgs) _
             Handles DataGrid_Rival.Navigate
 
