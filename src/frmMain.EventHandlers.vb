@@ -196,13 +196,13 @@ Partial Public Class frmMain
             IniFileHandler.WritePrivateProfileString(
                 "LunaticRaveIRmemo PE",
                 "AlwaysRankingUpdate",
-                CStr(1),
+                "1",
                 GetAppPath() & IniFileName)
         Else
             IniFileHandler.WritePrivateProfileString(
                 "LunaticRaveIRmemo PE",
                 "AlwaysRankingUpdate",
-                CStr(0),
+                "0",
                 GetAppPath() & IniFileName)
         End If
 
@@ -216,13 +216,13 @@ Partial Public Class frmMain
             IniFileHandler.WritePrivateProfileString(
                 "LunaticRaveIRmemo PE",
                 "AlwaysMyRankingUpdate",
-                CStr(1),
+                "1",
                 GetAppPath() & IniFileName)
         Else
             IniFileHandler.WritePrivateProfileString(
                 "LunaticRaveIRmemo PE",
                 "AlwaysMyRankingUpdate",
-                CStr(0),
+                "0",
                 GetAppPath() & IniFileName)
         End If
 

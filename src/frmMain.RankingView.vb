@@ -269,7 +269,7 @@ Partial Public Class frmMain
             If myBestscore.player = txtPlayerID.Text Then
                 ' The place is the 1-based position in the list, not the rank field. It stays 999
                 ' when the player is not listed.
-                intRanking = CType(intCurrentRow + 1, Integer)    '4桁目以降のランキング発見
+                intRanking = intCurrentRow + 1    '4桁目以降のランキング発見
             End If
 
             '以下、スコアキャッシュをデータビューのレコードセットに移し変える
@@ -327,7 +327,7 @@ Partial Public Class frmMain
             Dim Ranking As Integer = RankingView(strLRHash, DataSet2, BoolRankingUpdate)
             DataGrid3.DataSource = dvRanking
             ' Column 2 of the selected row supplies the title shown before the player's place.
-            DataGrid3.CaptionText = CType(DataGrid1.Item(DataGrid1.CurrentRowIndex, 2) & " - ID別トップランキング中 " & Ranking & "位", String)
+            DataGrid3.CaptionText = DataGrid1.Item(DataGrid1.CurrentRowIndex, 2) & " - ID別トップランキング中 " & Ranking & "位"
             lblState.Text = "Read OK"
             If DataGrid3.AllowNavigation And dvRanking.Count > 0 Then DataGrid3.CurrentRowIndex = 0
             pctRankingGraph.Refresh()       'グラフ描画
@@ -394,7 +394,7 @@ Partial Public Class frmMain
             DataGrid3.TableStyles(0).GridColumnStyles(RowNumber - 1).Width = 0
             'config.iniに書き込み
             IniFileHandler.WritePrivateProfileString("LunaticRaveIRmemo PE", _
-                "ScoreGrid_" & CType(RowNumber, String), CType(0, String), GetAppPath() & IniFileName)
+                "ScoreGrid_" & RowNumber, "0", GetAppPath() & IniFileName)
         Else
             '列を拡大する
             DataGrid1.TableStyles(0).GridColumnStyles(RowNumber).Width = m_ScoreColumnRowWidth(RowNumber)
@@ -403,7 +403,7 @@ Partial Public Class frmMain
             DataGrid3.TableStyles(0).GridColumnStyles(RowNumber - 1).Width = m_ScoreColumnRowWidth(RowNumber)
             'config.iniに書き込み
             IniFileHandler.WritePrivateProfileString("LunaticRaveIRmemo PE", _
-                "ScoreGrid_" & CType(RowNumber, String), CType(1, String), GetAppPath() & IniFileName)
+                "ScoreGrid_" & RowNumber, "1", GetAppPath() & IniFileName)
         End If
     End Sub
 

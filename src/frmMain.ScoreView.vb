@@ -464,12 +464,12 @@ Partial Public Class frmMain
                 ' throughout.
                 If decide_num = 0 Then decide_num = 1
                 strGroupName = strGroupName & " " & vs_rival_status.Name + vbCrLf
-                strGroupName += " Win  : " & vs_rival_status.Decide(0).ToString("000") & " (" & String.Format("{0:#0.00%}", CType(vs_rival_status.Decide(0) / decide_num, Double)) & ")" + vbCrLf
-                strGroupName += " Lose : " & vs_rival_status.Decide(1).ToString("000") & " (" & String.Format("{0:#0.00%}", CType(vs_rival_status.Decide(1) / decide_num, Double)) & ")" + vbCrLf
-                strGroupName += " Draw : " & vs_rival_status.Decide(2).ToString("000") & " (" & String.Format("{0:#0.00%}", CType(vs_rival_status.Decide(2) / decide_num, Double)) & ")" + vbCrLf
+                strGroupName += " Win  : " & vs_rival_status.Decide(0).ToString("000") & " (" & String.Format("{0:#0.00%}", vs_rival_status.Decide(0) / decide_num) & ")" + vbCrLf
+                strGroupName += " Lose : " & vs_rival_status.Decide(1).ToString("000") & " (" & String.Format("{0:#0.00%}", vs_rival_status.Decide(1) / decide_num) & ")" + vbCrLf
+                strGroupName += " Draw : " & vs_rival_status.Decide(2).ToString("000") & " (" & String.Format("{0:#0.00%}", vs_rival_status.Decide(2) / decide_num) & ")" + vbCrLf
                 ' This is the average difference over decided songs. For example, 30 over 4 gives
                 ' 7.5, shown as "+8". Negatives get "-" and zero shows "0".
-                strGroupName += " 平均スコア差 : " & String.Format("{0:+#;-#;0}", CType(vs_rival_status.ScoreDiff(0) / decide_num, Double)) + vbCrLf + vbCrLf
+                strGroupName += " 平均スコア差 : " & String.Format("{0:+#;-#;0}", vs_rival_status.ScoreDiff(0) / decide_num) + vbCrLf + vbCrLf
                 Me.txtStatus.AppendText(strGroupName)
 
                 vs_rival_status.radioSelect.Text = strGroupName

@@ -250,7 +250,7 @@ Partial Public Class frmMain
             TreeBmsGroupList.Nodes(i).ImageIndex = 0
             TreeBmsGroupList.Nodes(i).SelectedImageIndex = 1
 
-            listDatas = Load_ListData(GroupDirHead & listData.No & "\\" & "group.dat")
+            listDatas = Load_ListData(GroupDirHead & listData.No & "\\" & ListFileName)
 
             '全体表示ノードの挿入
             TreeBmsGroupList.Nodes(i).Nodes.Add("*All")
@@ -419,11 +419,11 @@ Partial Public Class frmMain
         ' ライバルの登録情報を取得する
         ' （成績ソート）
         '*************************************************************************
-        If File.Exists("Rival.xml") Then
+        If File.Exists(RivalXml) Then
             tmpArrayis = New ArrayList()
-            ' "Rival.xml" is resolved against the current directory, not GetAppPath() as the ini
+            ' RivalXml is resolved against the current directory, not GetAppPath() as the ini
             ' file is.
-            Xml = New XmlTextReader("Rival.xml")
+            Xml = New XmlTextReader(RivalXml)
             ' No resolver is set, so external DTDs and entities are not fetched.
             Xml.XmlResolver = Nothing
             ' The root element must be DataSet_RivalMng, or XmlException is thrown.
