@@ -43,15 +43,13 @@ Partial Public Class frmMain
     ' ライバル：'管理'クリック
     Private Sub btnRivalMng_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnRivalMng.Click
         Dim RivalMng As New frmRivalMrg
-        Dim bOK As Boolean
 
         ' ライバル管理ダイアログ
         RivalMng.ShowDialog(Me)
-        ' The result is read after the modal dialog closes. Rivals are reloaded only on OK.
-        bOK = RivalMng.IsOK()
 
         ' OKの場合は再表示
-        If bOK Then
+        ' The result is read after the modal dialog closes. Rivals are reloaded only on OK.
+        If RivalMng.IsOK() Then
             ' ライバル
             Load_RivalData()
         End If
@@ -87,7 +85,6 @@ Partial Public Class frmMain
 #Region "設定"
 
     Private Sub mnuSetting_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSetting.Click
-        Dim dlg As New frmSetting
         My.Forms.frmSetting.ShowDialog()
 
     End Sub

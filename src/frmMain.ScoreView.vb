@@ -41,8 +41,7 @@ Partial Public Class frmMain
                 ElseIf HtmlRecords(i).IndexOf("</score>") <> -1 Then
                     ' A record joins the list only on its closing tag. Its fields keep their
                     ' values until the next "<score" line resets them.
-                    Dim RecData As BmsScore = r
-                    lstScore.Add(RecData)
+                    lstScore.Add(r)
 
                 Else
                     min = HtmlRecords(i).IndexOf(">")
@@ -94,10 +93,8 @@ Partial Public Class frmMain
     Private Function ListToMemory(ByVal url As String, ByVal node_no As Integer) As Integer
         Dim ReadCount As Integer = 0
         Dim listDataList As New System.Collections.ArrayList
-        Dim strFilename As String
         Dim FileNo As Integer
         Dim HtmlRecords() As String
-        Dim url_target As String
         Dim strHtml As String
         Dim i As Integer
         Dim min, max, length As Integer
@@ -106,8 +103,7 @@ Partial Public Class frmMain
         ' An exception anywhere before the write loop skips writing every level file and leaves
         ' the label at "更新中". The count of records gathered so far is still returned.
         Try
-            url_target = url
-            strHtml = HttpGet(url_target, m_cc)
+            strHtml = HttpGet(url, m_cc)
             HtmlRecords = strHtml.Split(New Char() {ControlChars.Lf})
             i = 0
             flgStart = False
@@ -212,7 +208,6 @@ Partial Public Class frmMain
                 i += 1
             End While
 
-            strFilename = NewListFileName
             FileNo = FreeFile()
             ' Child node i receives the songs of level i. Node 0 gets no file. Every file is
             ' opened for output, so a level with no songs becomes an empty file. Each line is
@@ -249,7 +244,6 @@ Partial Public Class frmMain
         Dim rSelect As BmsScore
         Dim rMyScore As BmsScore
 
-        listDataList = New System.Collections.ArrayList
         listDataList = Load_ListData(FileName)
         rSelect = New BmsScore
         rSelect.comment = ""
@@ -368,11 +362,10 @@ Partial Public Class frmMain
         Dim i As Integer
         Dim ParentNode As TreeNode
         Dim ChildNode As TreeNode
-        Dim MySearchGrass(8) As Integer
-        Dim MyScore(8) As Integer
-        Dim strGroupName As String
+        Dim MyClear(8) As Integer
+        Dim MyRank(8) As Integer
+        Dim strRivalStatus As String
         Dim vs_rival_status As VsRivalStatus
-        Dim vs_my_status As VsRivalStatus
         Dim decide_num As Integer
         Dim j As Integer
 
@@ -380,8 +373,8 @@ Partial Public Class frmMain
         If Me.radioViewMyView1.Checked Then  'Myスコア
             ' New zeroed 9-element arrays are assigned on each redraw, so totals never carry over
             ' from the previous view.
-            m_MyScoreStatus.Clear = MySearchGrass
-            m_MyScoreStatus.Rank = MyScore
+            m_MyScoreStatus.Clear = MyClear
+            m_MyScoreStatus.Rank = MyRank
             Me.pnlRival.Visible = False
         Else  '対戦結果
             For Each rval_status In m_VsRivalStatus
@@ -455,24 +448,23 @@ Partial Public Class frmMain
             Me.txtStatus.AppendText(" E  : " & m_MyScoreStatus.Rank(0).ToString("000") + vbCrLf)
         Else
             Me.txtStatus.Text = ""
-            For Each vs_my_status In m_VsRivalStatus
-                vs_rival_status = vs_my_status
+            For Each vs_rival_status In m_VsRivalStatus
                 decide_num = vs_rival_status.Decide(0) + vs_rival_status.Decide(1) + vs_rival_status.Decide(2)
 
-                strGroupName = ""
+                strRivalStatus = ""
                 ' A floor of 1 avoids dividing by zero. A rival with no decided songs shows 0.00%
                 ' throughout.
                 If decide_num = 0 Then decide_num = 1
-                strGroupName = strGroupName & " " & vs_rival_status.Name + vbCrLf
-                strGroupName += " Win  : " & vs_rival_status.Decide(0).ToString("000") & " (" & String.Format("{0:#0.00%}", vs_rival_status.Decide(0) / decide_num) & ")" + vbCrLf
-                strGroupName += " Lose : " & vs_rival_status.Decide(1).ToString("000") & " (" & String.Format("{0:#0.00%}", vs_rival_status.Decide(1) / decide_num) & ")" + vbCrLf
-                strGroupName += " Draw : " & vs_rival_status.Decide(2).ToString("000") & " (" & String.Format("{0:#0.00%}", vs_rival_status.Decide(2) / decide_num) & ")" + vbCrLf
+                strRivalStatus = strRivalStatus & " " & vs_rival_status.Name + vbCrLf
+                strRivalStatus += " Win  : " & vs_rival_status.Decide(0).ToString("000") & " (" & String.Format("{0:#0.00%}", vs_rival_status.Decide(0) / decide_num) & ")" + vbCrLf
+                strRivalStatus += " Lose : " & vs_rival_status.Decide(1).ToString("000") & " (" & String.Format("{0:#0.00%}", vs_rival_status.Decide(1) / decide_num) & ")" + vbCrLf
+                strRivalStatus += " Draw : " & vs_rival_status.Decide(2).ToString("000") & " (" & String.Format("{0:#0.00%}", vs_rival_status.Decide(2) / decide_num) & ")" + vbCrLf
                 ' This is the average difference over decided songs. For example, 30 over 4 gives
                 ' 7.5, shown as "+8". Negatives get "-" and zero shows "0".
-                strGroupName += " 平均スコア差 : " & String.Format("{0:+#;-#;0}", vs_rival_status.ScoreDiff(0) / decide_num) + vbCrLf + vbCrLf
-                Me.txtStatus.AppendText(strGroupName)
+                strRivalStatus += " 平均スコア差 : " & String.Format("{0:+#;-#;0}", vs_rival_status.ScoreDiff(0) / decide_num) + vbCrLf + vbCrLf
+                Me.txtStatus.AppendText(strRivalStatus)
 
-                vs_rival_status.radioSelect.Text = strGroupName
+                vs_rival_status.radioSelect.Text = strRivalStatus
             Next
         End If
         System.GC.Collect()

@@ -133,14 +133,11 @@ Partial Public Class frmMain
         i = 0
         'すべてのBMS更新
         '全ランキングを保存
-        AlllistDatas = New ArrayList
         ' Only the first group in m_GroupList is walked, so the tables of every other group are
         ' never downloaded by this menu item.
         AlllistDatas = Load_ListData(GroupDirHead & m_GroupList(0).No & "\\" & ListFileName)
 
         For Each listData1 As ListData In AlllistDatas
-            listDatas = New ArrayList
-
             ' i is counted from zero, so the label reads "Reading 0/N" for the first table and
             ' "Reading N-1/N" for the last.
             Me.lblState.Text = "Reading " & i & "/" & AlllistDatas.Count
@@ -151,8 +148,6 @@ Partial Public Class frmMain
 
             j = 0
             For Each listData2 As ListData In listDatas
-
-                BmsScores = New ArrayList
 
                 Me.lblStateInfo.Text = listData2.Name
                 Me.lblStateInfo.Refresh()
@@ -192,12 +187,9 @@ Partial Public Class frmMain
         Dim bufScoreGrid As New System.Text.StringBuilder(1024)
         Dim bufNazoPath As New System.Text.StringBuilder(1024)
         Dim bufRankingViewVisible As New System.Text.StringBuilder(1024)
-        Dim defaultData As Double
 
         Dim listDatas As ArrayList
         Dim listData, listData2 As ListData
-
-        defaultData = 187169
 
         '*************************************************************************
         'iniファイルの初期設定が行われていないフィールドを初期化 
@@ -245,7 +237,6 @@ Partial Public Class frmMain
         ' m_GroupList.
         For Each listData In m_GroupList
 
-            listDatas = New ArrayList()
             TreeBmsGroupList.Nodes.Add(listData.Name)
             TreeBmsGroupList.Nodes(i).ImageIndex = 0
             TreeBmsGroupList.Nodes(i).SelectedImageIndex = 1
@@ -398,7 +389,6 @@ Partial Public Class frmMain
     Private Sub Load_RivalData()
         Dim radioSelect As RadioButton
         Dim VsRivalStatus As VsRivalStatus
-        Dim tmpArrayis As ArrayList
 
         Dim Xml As XmlTextReader
         Dim tmpDecide() As Integer
@@ -420,7 +410,6 @@ Partial Public Class frmMain
         ' （成績ソート）
         '*************************************************************************
         If File.Exists(RivalXml) Then
-            tmpArrayis = New ArrayList()
             ' RivalXml is resolved against the current directory, not GetAppPath() as the ini
             ' file is.
             Xml = New XmlTextReader(RivalXml)
