@@ -16,11 +16,11 @@ Partial Public Class frmMain
         Dim fb As SolidBrush
         Dim drawFont, drawFontBold As Font
         Dim drawPen, drawMesh As Pen
-        Dim numofnotes, heightscale, drawx, drawy As Integer
+        Dim maxExScore, heightscale, drawx, drawy As Integer
         Dim rivalpb, rivalgb, rivalbb, rivalcb1, rivalcb2, rivalbab, rivalpob, rivalkpb As SolidBrush
-        Dim rivalgraphbb, rivalgraphrb, rivalgraphba As Integer
-        Dim myedonotes As Object
-        Dim myedonum As Integer
+        Dim emptyPoor, plainPoor, myEmptyPoor As Integer
+        Dim totalNotesEntry As Object
+        Dim totalNotes As Integer
         Dim plotOffset As Point
         Dim PlayerID As String
 
@@ -103,28 +103,28 @@ Partial Public Class frmMain
                 DataGrid3.CurrentRowIndex >= 0 And DataGrid1.CurrentRowIndex >= 0 Then
 
                 ' Column 14 of the own-score row is the key for the note count lookup.
-                myedonotes = m_TotalNotesHT(DataGrid1.Item(DataGrid1.CurrentRowIndex, 14))
+                totalNotesEntry = m_TotalNotesHT(DataGrid1.Item(DataGrid1.CurrentRowIndex, 14))
 
-                myedonum = 0
-                If Not myedonotes Is Nothing Then
-                    If IsNumeric(myedonotes) Then
-                        myedonum = CInt(myedonotes)
+                totalNotes = 0
+                If Not totalNotesEntry Is Nothing Then
+                    If IsNumeric(totalNotesEntry) Then
+                        totalNotes = CInt(totalNotesEntry)
                     End If
                 End If
 
                 ' When the lookup misses or is not numeric, half the value at row index 0, column
                 ' 2 of the ranking grid is used instead. The Double result is rounded into an
                 ' Integer, so 2469 gives 1234.
-                If myedonum = 0 Then
-                    myedonum = CInt(DataGrid3.Item(0, 2)) / 2
+                If totalNotes = 0 Then
+                    totalNotes = CInt(DataGrid3.Item(0, 2)) / 2
                 End If
 
-                ' numofnotes is the EX score ceiling drawn as MAX, at two per note, so 1000 notes
+                ' maxExScore is the EX score ceiling drawn as MAX, at two per note, so 1000 notes
                 ' give 2000.
-                numofnotes = myedonum * 2
+                maxExScore = totalNotes * 2
 
                 e.Graphics.DrawString("Total", drawFont, fb, 8, rect.Bottom - rect.Height * 0.03333333333333333)
-                e.Graphics.DrawString(String.Format("{0,6:0}", myedonum), drawFont, fb, 32, rect.Bottom - rect.Height * 0.03333333333333333)
+                e.Graphics.DrawString(String.Format("{0,6:0}", totalNotes), drawFont, fb, 32, rect.Bottom - rect.Height * 0.03333333333333333)
 
                 If radioViewRivalGraph1.Checked Then
                     ' m is the MAX line and l is the zero line; heightscale is the pixel span
@@ -133,17 +133,17 @@ Partial Public Class frmMain
                     l = rect.Y + (rect.Height - rect.Y) / 11 * 10
                     heightscale = l - m
                     drawx = rect.Height * 0.08888888888888889
-                    e.Graphics.DrawString(String.Format("{0,5:0}", numofnotes), drawFont, fb, drawx, (rect.Height - rect.Y) / 11 * 1 - 4)
+                    e.Graphics.DrawString(String.Format("{0,5:0}", maxExScore), drawFont, fb, drawx, (rect.Height - rect.Y) / 11 * 1 - 4)
                     ' Grade lines are ninths of MAX rounded up. With 2000, AAA is 1778, AA is 1556
                     ' and A is 1334.
-                    e.Graphics.DrawString(String.Format("{0,5:0}", Math.Ceiling(numofnotes * 8 / 9)), drawFont, fb, drawx, (rect.Height - rect.Y) / 11 * 2 - 4)
-                    e.Graphics.DrawString(String.Format("{0,5:0}", Math.Ceiling(numofnotes * 7 / 9)), drawFont, fb, drawx, (rect.Height - rect.Y) / 11 * 3 - 4)
-                    e.Graphics.DrawString(String.Format("{0,5:0}", Math.Ceiling(numofnotes * 6 / 9)), drawFont, fb, drawx, (rect.Height - rect.Y) / 11 * 4 - 4)
-                    e.Graphics.DrawString(String.Format("{0,5:0}", Math.Ceiling(numofnotes * 5 / 9)), drawFont, fb, drawx, (rect.Height - rect.Y) / 11 * 5 - 4)
-                    e.Graphics.DrawString(String.Format("{0,5:0}", Math.Ceiling(numofnotes * 4 / 9)), drawFont, fb, drawx, (rect.Height - rect.Y) / 11 * 6 - 4)
-                    e.Graphics.DrawString(String.Format("{0,5:0}", Math.Ceiling(numofnotes * 3 / 9)), drawFont, fb, drawx, (rect.Height - rect.Y) / 11 * 7 - 4)
-                    e.Graphics.DrawString(String.Format("{0,5:0}", Math.Ceiling(numofnotes * 2 / 9)), drawFont, fb, drawx, (rect.Height - rect.Y) / 11 * 8 - 4)
-                    e.Graphics.DrawString(String.Format("{0,5:0}", Math.Ceiling(numofnotes * 1 / 9)), drawFont, fb, drawx, (rect.Height - rect.Y) / 11 * 9 - 4)
+                    e.Graphics.DrawString(String.Format("{0,5:0}", Math.Ceiling(maxExScore * 8 / 9)), drawFont, fb, drawx, (rect.Height - rect.Y) / 11 * 2 - 4)
+                    e.Graphics.DrawString(String.Format("{0,5:0}", Math.Ceiling(maxExScore * 7 / 9)), drawFont, fb, drawx, (rect.Height - rect.Y) / 11 * 3 - 4)
+                    e.Graphics.DrawString(String.Format("{0,5:0}", Math.Ceiling(maxExScore * 6 / 9)), drawFont, fb, drawx, (rect.Height - rect.Y) / 11 * 4 - 4)
+                    e.Graphics.DrawString(String.Format("{0,5:0}", Math.Ceiling(maxExScore * 5 / 9)), drawFont, fb, drawx, (rect.Height - rect.Y) / 11 * 5 - 4)
+                    e.Graphics.DrawString(String.Format("{0,5:0}", Math.Ceiling(maxExScore * 4 / 9)), drawFont, fb, drawx, (rect.Height - rect.Y) / 11 * 6 - 4)
+                    e.Graphics.DrawString(String.Format("{0,5:0}", Math.Ceiling(maxExScore * 3 / 9)), drawFont, fb, drawx, (rect.Height - rect.Y) / 11 * 7 - 4)
+                    e.Graphics.DrawString(String.Format("{0,5:0}", Math.Ceiling(maxExScore * 2 / 9)), drawFont, fb, drawx, (rect.Height - rect.Y) / 11 * 8 - 4)
+                    e.Graphics.DrawString(String.Format("{0,5:0}", Math.Ceiling(maxExScore * 1 / 9)), drawFont, fb, drawx, (rect.Height - rect.Y) / 11 * 9 - 4)
                     e.Graphics.DrawString(String.Format("{0,5:0}", 0), drawFont, fb, drawx, (rect.Height - rect.Y) / 11 * 10 - 4)
 
                     ' The top byte is alpha, so both bars are partly see-through.
@@ -153,13 +153,13 @@ Partial Public Class frmMain
                     ' The bar top is the scaled EX score measured up from the zero line. At 360 px
                     ' heightscale is 294 (33 to 327), so EX 1500 of 2000 puts the top at 106 and
                     ' the height is 221.
-                    q = m + heightscale - heightscale * m_SelectedRankingScore.exscore / numofnotes
+                    q = m + heightscale - heightscale * m_SelectedRankingScore.exscore / maxExScore
                     e.Graphics.FillRectangle(rivalpb, drawx, q, CInt(rect.Height * 0.08888888888888889), heightscale - q + m)
                     e.Graphics.DrawString("Rival", drawFont, fb, drawx, rect.Height * 0.011111111111111112)
                     e.Graphics.DrawString(m_SelectedRankingScore.exscore, drawFont, fb, drawx, rect.Height * 0.05555555555555555)
 
                     drawx = rect.Height * 0.35555555555555557
-                    q = m + heightscale - heightscale * m_SelectedMyScore.exscore / numofnotes
+                    q = m + heightscale - heightscale * m_SelectedMyScore.exscore / maxExScore
                     e.Graphics.FillRectangle(rivalgb, drawx, q, CInt(rect.Height * 0.08888888888888889), heightscale - q + m)
                     e.Graphics.DrawString("You", drawFont, fb, drawx, rect.Height * 0.011111111111111112)
                     e.Graphics.DrawString(m_SelectedMyScore.exscore, drawFont, fb, drawx, rect.Height * 0.05555555555555555)
@@ -185,52 +185,52 @@ Partial Public Class frmMain
                     drawy = rect.Height * 0.13333333333333333
                     ' Segments stack upward from the 0% line in the order JG, GR, GO, BA, PO. s is
                     ' the running top, and l becomes each segment's height as the old top minus
-                    ' the new one. Scaling is by myedonum, not numofnotes, so 100% means every
+                    ' the new one. Scaling is by totalNotes, not maxExScore, so 100% means every
                     ' note is judged.
-                    s = m + heightscale - heightscale * m_SelectedRankingScore.pgreat / myedonum
+                    s = m + heightscale - heightscale * m_SelectedRankingScore.pgreat / totalNotes
                     l = heightscale - s + m
                     e.Graphics.FillRectangle(rivalbb, drawy, s, drawx, l)
                     l = s
-                    s = s - heightscale * m_SelectedRankingScore.great / myedonum
+                    s = s - heightscale * m_SelectedRankingScore.great / totalNotes
                     l = l - s
                     e.Graphics.FillRectangle(rivalcb1, drawy, s, drawx, l)
                     l = s
-                    s = s - heightscale * m_SelectedRankingScore.good / myedonum
+                    s = s - heightscale * m_SelectedRankingScore.good / totalNotes
                     l = l - s
                     e.Graphics.FillRectangle(rivalcb2, drawy, s, drawx, l)
                     l = s
-                    s = s - heightscale * m_SelectedRankingScore.bad / myedonum
+                    s = s - heightscale * m_SelectedRankingScore.bad / totalNotes
                     l = l - s
                     e.Graphics.FillRectangle(rivalbab, drawy, s, drawx, l)
                     l = s
-                    s = s - heightscale * m_SelectedRankingScore.poor / myedonum
+                    s = s - heightscale * m_SelectedRankingScore.poor / totalNotes
                     l = l - s
                     e.Graphics.FillRectangle(rivalpob, drawy, s, drawx, l)
                     ' Gray is painted from the running top s up to the 100% line m, after the
                     ' black poor segment. It only has positive height when the counts sum past
-                    ' myedonum, and it then covers the part of poor that is the excess.
+                    ' totalNotes, and it then covers the part of poor that is the excess.
                     l = m - s
                     e.Graphics.FillRectangle(rivalkpb, drawy, s, drawx, l)
                     e.Graphics.DrawString("Rival", drawFont, fb, drawy, rect.Height * 0.011111111111111112)
                     'Bar graph filling(You)
                     drawy = rect.Height * 0.26666666666666666
-                    s = m + heightscale - heightscale * m_SelectedMyScore.pgreat / myedonum
+                    s = m + heightscale - heightscale * m_SelectedMyScore.pgreat / totalNotes
                     l = heightscale - s + m
                     e.Graphics.FillRectangle(rivalbb, drawy, s, drawx, l)
                     l = s
-                    s = s - heightscale * m_SelectedMyScore.great / myedonum
+                    s = s - heightscale * m_SelectedMyScore.great / totalNotes
                     l = l - s
                     e.Graphics.FillRectangle(rivalcb1, drawy, s, drawx, l)
                     l = s
-                    s = s - heightscale * m_SelectedMyScore.good / myedonum
+                    s = s - heightscale * m_SelectedMyScore.good / totalNotes
                     l = l - s
                     e.Graphics.FillRectangle(rivalcb2, drawy, s, drawx, l)
                     l = s
-                    s = s - heightscale * m_SelectedMyScore.bad / myedonum
+                    s = s - heightscale * m_SelectedMyScore.bad / totalNotes
                     l = l - s
                     e.Graphics.FillRectangle(rivalbab, drawy, s, drawx, l)
                     l = s
-                    s = s - heightscale * m_SelectedMyScore.poor / myedonum
+                    s = s - heightscale * m_SelectedMyScore.poor / totalNotes
                     l = l - s
                     e.Graphics.FillRectangle(rivalpob, drawy, s, drawx, l)
                     l = m - s
@@ -262,67 +262,67 @@ Partial Public Class frmMain
                     drawx = rect.Height * 0.4888888888888889
                     e.Graphics.DrawString("Rival", drawFont, fb, drawx, rect.Height * 0.011111111111111112)
                     ' Judgements beyond the note count are counted as empty poors. The excess of
-                    ' the five counts over myedonum goes to 空PO, and the rest of poor stays PO.
+                    ' the five counts over totalNotes goes to 空PO, and the rest of poor stays PO.
                     ' For example, with 1000 notes and counts 800/150/20/10/40, the sum is 1020,
                     ' so 空PO is 20 and PO is 20.
-                    rivalgraphbb = -(myedonum - m_SelectedRankingScore.pgreat - m_SelectedRankingScore.great - m_SelectedRankingScore.good - m_SelectedRankingScore.bad - m_SelectedRankingScore.poor)
-                    rivalgraphrb = m_SelectedRankingScore.poor - rivalgraphbb
-                    e.Graphics.DrawString(String.Format("{0,7:0.0%}", m_SelectedRankingScore.pgreat / myedonum), drawFont, fb, drawx, rect.Height * 0.06666666666666667)
-                    e.Graphics.DrawString(String.Format("{0,7:0.0%}", m_SelectedRankingScore.great / myedonum), drawFont, fb, drawx, rect.Height * 0.2)
-                    e.Graphics.DrawString(String.Format("{0,7:0.0%}", m_SelectedRankingScore.good / myedonum), drawFont, fb, drawx, rect.Height * 0.3333333333333333)
-                    e.Graphics.DrawString(String.Format("{0,7:0.0%}", m_SelectedRankingScore.bad / myedonum), drawFont, fb, drawx, rect.Height * 0.4666666666666667)
-                    e.Graphics.DrawString(String.Format("{0,7:0.0%}", rivalgraphrb / myedonum), drawFont, fb, drawx, rect.Height * 0.6)
-                    e.Graphics.DrawString(String.Format("{0,7:0.0%}", rivalgraphbb / myedonum), drawFont, fb, drawx, rect.Height * 0.7333333333333333)
+                    emptyPoor = -(totalNotes - m_SelectedRankingScore.pgreat - m_SelectedRankingScore.great - m_SelectedRankingScore.good - m_SelectedRankingScore.bad - m_SelectedRankingScore.poor)
+                    plainPoor = m_SelectedRankingScore.poor - emptyPoor
+                    e.Graphics.DrawString(String.Format("{0,7:0.0%}", m_SelectedRankingScore.pgreat / totalNotes), drawFont, fb, drawx, rect.Height * 0.06666666666666667)
+                    e.Graphics.DrawString(String.Format("{0,7:0.0%}", m_SelectedRankingScore.great / totalNotes), drawFont, fb, drawx, rect.Height * 0.2)
+                    e.Graphics.DrawString(String.Format("{0,7:0.0%}", m_SelectedRankingScore.good / totalNotes), drawFont, fb, drawx, rect.Height * 0.3333333333333333)
+                    e.Graphics.DrawString(String.Format("{0,7:0.0%}", m_SelectedRankingScore.bad / totalNotes), drawFont, fb, drawx, rect.Height * 0.4666666666666667)
+                    e.Graphics.DrawString(String.Format("{0,7:0.0%}", plainPoor / totalNotes), drawFont, fb, drawx, rect.Height * 0.6)
+                    e.Graphics.DrawString(String.Format("{0,7:0.0%}", emptyPoor / totalNotes), drawFont, fb, drawx, rect.Height * 0.7333333333333333)
                     e.Graphics.DrawString(String.Format("{0,7:0}", m_SelectedRankingScore.pgreat), drawFont, fb, drawx, rect.Height * 40 / 360)
                     e.Graphics.DrawString(String.Format("{0,7:0}", m_SelectedRankingScore.great), drawFont, fb, drawx, rect.Height * 88 / 360)
                     e.Graphics.DrawString(String.Format("{0,7:0}", m_SelectedRankingScore.good), drawFont, fb, drawx, rect.Height * 136 / 360)
                     e.Graphics.DrawString(String.Format("{0,7:0}", m_SelectedRankingScore.bad), drawFont, fb, drawx, rect.Height * 184 / 360)
-                    e.Graphics.DrawString(String.Format("{0,7:0}", rivalgraphrb), drawFont, fb, drawx, rect.Height * 232 / 360)
-                    e.Graphics.DrawString(String.Format("{0,7:0}", rivalgraphbb), drawFont, fb, drawx, rect.Height * 280 / 360)
+                    e.Graphics.DrawString(String.Format("{0,7:0}", plainPoor), drawFont, fb, drawx, rect.Height * 232 / 360)
+                    e.Graphics.DrawString(String.Format("{0,7:0}", emptyPoor), drawFont, fb, drawx, rect.Height * 280 / 360)
 
                     'Difference column
                     drawx = rect.Height * 0.6222222222222222
-                    ' Order matters here: rivalgraphbb and rivalgraphrb still hold the rival's
+                    ' Order matters here: emptyPoor and plainPoor still hold the rival's
                     ' excess and adjusted poor from the Rival column. The next two lines turn them
                     ' into your value minus the rival's. Only after that does the Your column
                     ' recompute them.
-                    rivalgraphba = -(myedonum - m_SelectedMyScore.pgreat - m_SelectedMyScore.great - m_SelectedMyScore.good - m_SelectedMyScore.bad - m_SelectedMyScore.poor)
-                    rivalgraphbb = rivalgraphba - rivalgraphbb
-                    rivalgraphrb = m_SelectedMyScore.poor - rivalgraphba - rivalgraphrb
+                    myEmptyPoor = -(totalNotes - m_SelectedMyScore.pgreat - m_SelectedMyScore.great - m_SelectedMyScore.good - m_SelectedMyScore.bad - m_SelectedMyScore.poor)
+                    emptyPoor = myEmptyPoor - emptyPoor
+                    plainPoor = m_SelectedMyScore.poor - myEmptyPoor - plainPoor
                     e.Graphics.DrawString("diff", drawFont, fb, drawx, rect.Height * 0.011111111111111112)
-                    ' Differences are your count minus the rival's, scaled by myedonum.
-                    e.Graphics.DrawString(String.Format("{0,7:0.0%}", (m_SelectedMyScore.pgreat - m_SelectedRankingScore.pgreat) / myedonum), drawFont, fb, drawx, rect.Height * 0.06666666666666667)
-                    e.Graphics.DrawString(String.Format("{0,7:0.0%}", (m_SelectedMyScore.great - m_SelectedRankingScore.great) / myedonum), drawFont, fb, drawx, rect.Height * 0.2)
-                    e.Graphics.DrawString(String.Format("{0,7:0.0%}", (m_SelectedMyScore.good - m_SelectedRankingScore.good) / myedonum), drawFont, fb, drawx, rect.Height * 0.3333333333333333)
-                    e.Graphics.DrawString(String.Format("{0,7:0.0%}", (m_SelectedMyScore.bad - m_SelectedRankingScore.bad) / myedonum), drawFont, fb, drawx, rect.Height * 0.4666666666666667)
-                    e.Graphics.DrawString(String.Format("{0,7:0.0%}", rivalgraphrb / myedonum), drawFont, fb, drawx, rect.Height * 0.6)
-                    e.Graphics.DrawString(String.Format("{0,7:0.0%}", rivalgraphbb / myedonum), drawFont, fb, drawx, rect.Height * 0.7333333333333333)
+                    ' Differences are your count minus the rival's, scaled by totalNotes.
+                    e.Graphics.DrawString(String.Format("{0,7:0.0%}", (m_SelectedMyScore.pgreat - m_SelectedRankingScore.pgreat) / totalNotes), drawFont, fb, drawx, rect.Height * 0.06666666666666667)
+                    e.Graphics.DrawString(String.Format("{0,7:0.0%}", (m_SelectedMyScore.great - m_SelectedRankingScore.great) / totalNotes), drawFont, fb, drawx, rect.Height * 0.2)
+                    e.Graphics.DrawString(String.Format("{0,7:0.0%}", (m_SelectedMyScore.good - m_SelectedRankingScore.good) / totalNotes), drawFont, fb, drawx, rect.Height * 0.3333333333333333)
+                    e.Graphics.DrawString(String.Format("{0,7:0.0%}", (m_SelectedMyScore.bad - m_SelectedRankingScore.bad) / totalNotes), drawFont, fb, drawx, rect.Height * 0.4666666666666667)
+                    e.Graphics.DrawString(String.Format("{0,7:0.0%}", plainPoor / totalNotes), drawFont, fb, drawx, rect.Height * 0.6)
+                    e.Graphics.DrawString(String.Format("{0,7:0.0%}", emptyPoor / totalNotes), drawFont, fb, drawx, rect.Height * 0.7333333333333333)
                     e.Graphics.DrawString(String.Format("{0,7:0}", m_SelectedMyScore.pgreat - m_SelectedRankingScore.pgreat), drawFont, fb, drawx, rect.Height * 40 / 360)
                     e.Graphics.DrawString(String.Format("{0,7:0}", m_SelectedMyScore.great - m_SelectedRankingScore.great), drawFont, fb, drawx, rect.Height * 88 / 360)
                     e.Graphics.DrawString(String.Format("{0,7:0}", m_SelectedMyScore.good - m_SelectedRankingScore.good), drawFont, fb, drawx, rect.Height * 136 / 360)
                     e.Graphics.DrawString(String.Format("{0,7:0}", m_SelectedMyScore.bad - m_SelectedRankingScore.bad), drawFont, fb, drawx, rect.Height * 184 / 360)
-                    e.Graphics.DrawString(String.Format("{0,7:0}", rivalgraphrb), drawFont, fb, drawx, rect.Height * 232 / 360)
-                    e.Graphics.DrawString(String.Format("{0,7:0}", rivalgraphbb), drawFont, fb, drawx, rect.Height * 280 / 360)
+                    e.Graphics.DrawString(String.Format("{0,7:0}", plainPoor), drawFont, fb, drawx, rect.Height * 232 / 360)
+                    e.Graphics.DrawString(String.Format("{0,7:0}", emptyPoor), drawFont, fb, drawx, rect.Height * 280 / 360)
 
                     'Your column
                     drawx = rect.Height * 0.7555555555555555
                     ' This is recomputed for your own counts only after the difference column has
                     ' used the rival values.
-                    rivalgraphbb = -(myedonum - m_SelectedMyScore.pgreat - m_SelectedMyScore.great - m_SelectedMyScore.good - m_SelectedMyScore.bad - m_SelectedMyScore.poor)
-                    rivalgraphrb = m_SelectedMyScore.poor - rivalgraphbb
+                    emptyPoor = -(totalNotes - m_SelectedMyScore.pgreat - m_SelectedMyScore.great - m_SelectedMyScore.good - m_SelectedMyScore.bad - m_SelectedMyScore.poor)
+                    plainPoor = m_SelectedMyScore.poor - emptyPoor
                     e.Graphics.DrawString("You", drawFont, fb, drawx, rect.Height * 0.011111111111111112)
-                    e.Graphics.DrawString(String.Format("{0,7:0.0%}", m_SelectedMyScore.pgreat / myedonum), drawFont, fb, drawx, rect.Height * 0.06666666666666667)
-                    e.Graphics.DrawString(String.Format("{0,7:0.0%}", m_SelectedMyScore.great / myedonum), drawFont, fb, drawx, rect.Height * 0.2)
-                    e.Graphics.DrawString(String.Format("{0,7:0.0%}", m_SelectedMyScore.good / myedonum), drawFont, fb, drawx, rect.Height * 0.3333333333333333)
-                    e.Graphics.DrawString(String.Format("{0,7:0.0%}", m_SelectedMyScore.bad / myedonum), drawFont, fb, drawx, rect.Height * 0.4666666666666667)
-                    e.Graphics.DrawString(String.Format("{0,7:0.0%}", rivalgraphrb / myedonum), drawFont, fb, drawx, rect.Height * 0.6)
-                    e.Graphics.DrawString(String.Format("{0,7:0.0%}", rivalgraphbb / myedonum), drawFont, fb, drawx, rect.Height * 0.7333333333333333)
+                    e.Graphics.DrawString(String.Format("{0,7:0.0%}", m_SelectedMyScore.pgreat / totalNotes), drawFont, fb, drawx, rect.Height * 0.06666666666666667)
+                    e.Graphics.DrawString(String.Format("{0,7:0.0%}", m_SelectedMyScore.great / totalNotes), drawFont, fb, drawx, rect.Height * 0.2)
+                    e.Graphics.DrawString(String.Format("{0,7:0.0%}", m_SelectedMyScore.good / totalNotes), drawFont, fb, drawx, rect.Height * 0.3333333333333333)
+                    e.Graphics.DrawString(String.Format("{0,7:0.0%}", m_SelectedMyScore.bad / totalNotes), drawFont, fb, drawx, rect.Height * 0.4666666666666667)
+                    e.Graphics.DrawString(String.Format("{0,7:0.0%}", plainPoor / totalNotes), drawFont, fb, drawx, rect.Height * 0.6)
+                    e.Graphics.DrawString(String.Format("{0,7:0.0%}", emptyPoor / totalNotes), drawFont, fb, drawx, rect.Height * 0.7333333333333333)
                     e.Graphics.DrawString(String.Format("{0,7:0}", m_SelectedMyScore.pgreat), drawFont, fb, drawx, rect.Height * 40 / 360)
                     e.Graphics.DrawString(String.Format("{0,7:0}", m_SelectedMyScore.great), drawFont, fb, drawx, rect.Height * 88 / 360)
                     e.Graphics.DrawString(String.Format("{0,7:0}", m_SelectedMyScore.good), drawFont, fb, drawx, rect.Height * 136 / 360)
                     e.Graphics.DrawString(String.Format("{0,7:0}", m_SelectedMyScore.bad), drawFont, fb, drawx, rect.Height * 184 / 360)
-                    e.Graphics.DrawString(String.Format("{0,7:0}", rivalgraphrb), drawFont, fb, drawx, rect.Height * 232 / 360)
-                    e.Graphics.DrawString(String.Format("{0,7:0}", rivalgraphbb), drawFont, fb, drawx, rect.Height * 280 / 360)
+                    e.Graphics.DrawString(String.Format("{0,7:0}", plainPoor), drawFont, fb, drawx, rect.Height * 232 / 360)
+                    e.Graphics.DrawString(String.Format("{0,7:0}", emptyPoor), drawFont, fb, drawx, rect.Height * 280 / 360)
 
                 End If
             End If
@@ -347,20 +347,20 @@ Partial Public Class frmMain
                 m_SelectedRankingScore.bad = DataGrid3.Item(DataGrid3.CurrentRowIndex, 9)
                 m_SelectedRankingScore.poor = DataGrid3.Item(DataGrid3.CurrentRowIndex, 10)
 
-                myedonotes = m_TotalNotesHT(DataGrid1.Item(DataGrid1.CurrentRowIndex, 14))
+                totalNotesEntry = m_TotalNotesHT(DataGrid1.Item(DataGrid1.CurrentRowIndex, 14))
 
-                myedonum = 0
+                totalNotes = 0
 
-                If Not myedonotes Is Nothing Then
-                    If IsNumeric(myedonotes) Then
-                        myedonum = CInt(myedonotes)
+                If Not totalNotesEntry Is Nothing Then
+                    If IsNumeric(totalNotesEntry) Then
+                        totalNotes = CInt(totalNotesEntry)
                     End If
                 End If
 
-                If myedonum = 0 Then
-                    myedonum = CInt(DataGrid3.Item(0, 2)) / 2
+                If totalNotes = 0 Then
+                    totalNotes = CInt(DataGrid3.Item(0, 2)) / 2
                 End If
-                numofnotes = myedonum * 2
+                maxExScore = totalNotes * 2
 
                 ' p is the tick count on each axis, s is the margin, and drawx is the plotted
                 ' side. At m_PlotScale 2 the plot is 1024 px, giving p 10, s 26 and drawx 972. At
@@ -397,10 +397,10 @@ Partial Public Class frmMain
                 ' The axis lines are fixed to the box at x 44 and 44 px above the bottom, while
                 ' their ticks and labels move with the pan.
                 e.Graphics.DrawLine(drawPen, 44, 0, 44, pctRankingGraph.Height)
-                ' Y ticks run from numofnotes at the top down to 0 at the bottom.
+                ' Y ticks run from maxExScore at the top down to 0 at the bottom.
                 For i = 0 To p
                     e.Graphics.DrawString( _
-                                           CInt(numofnotes * (p - i) / p).ToString(), _
+                                           CInt(maxExScore * (p - i) / p).ToString(), _
                                            drawFont, Brushes.Black, 0, s + CInt(drawx * i / p) - plotOffset.Y - 4)
                     e.Graphics.DrawLine(drawPen, 40, s + CInt(drawx * i / p) - plotOffset.Y, 48, s + CInt(drawx * i / p) - plotOffset.Y)
                 Next
@@ -409,30 +409,30 @@ Partial Public Class frmMain
                 Next
                 e.Graphics.DrawLine(drawPen, 0, pctRankingGraph.Height - 44, pctRankingGraph.Width, pctRankingGraph.Height - 44)
 
-                ' X ticks run from myedonum at the left to 0 at the right, matching the point
+                ' X ticks run from totalNotes at the left to 0 at the right, matching the point
                 ' mapping below.
                 For i = 0 To p
                     e.Graphics.DrawString( _
-                                           CInt(myedonum - myedonum * i / p).ToString(), _
+                                           CInt(totalNotes - totalNotes * i / p).ToString(), _
                                            drawFont, Brushes.Black, s + CInt(drawx * i / p) - plotOffset.X, pctRankingGraph.Height - 38)
                     e.Graphics.DrawLine(drawPen, s + CInt(drawx * i / p) - plotOffset.X, pctRankingGraph.Height - 48, s + CInt(drawx * i / p) - plotOffset.X, pctRankingGraph.Height - 40)
                 Next
-                For Each Player_idrow As DataRowView In dvRanking
+                For Each rankingRow As DataRowView In dvRanking
                     ' x is the bad plus poor count (columns 9 and 10), measured leftward from the
                     ' right edge, and y is the EX score (column 2), measured up from the bottom.
                     ' Rows with few misses and high scores land top right. The 4 px square is
                     ' centred on the point by the -2.
-                    e.Graphics.FillRectangle(Brushes.Yellow, CInt((s + drawx) - drawx * ((Player_idrow.Item(9) + Player_idrow.Item(10)) / myedonum) - plotOffset.X - 2), CInt((s + drawx) - drawx * (Player_idrow.Item(2) / numofnotes) - plotOffset.Y - 2), 4, 4)
+                    e.Graphics.FillRectangle(Brushes.Yellow, CInt((s + drawx) - drawx * ((rankingRow.Item(9) + rankingRow.Item(10)) / totalNotes) - plotOffset.X - 2), CInt((s + drawx) - drawx * (rankingRow.Item(2) / maxExScore) - plotOffset.Y - 2), 4, 4)
 
-                    PlayerID = Player_idrow.Item(13)
+                    PlayerID = rankingRow.Item(13)
                     ' Your own ID is tested first, so if it also matches the selected ranking row
                     ' it is drawn red, not blue.
                     If PlayerID = txtPlayerID.Text Then
-                        e.Graphics.DrawString(PlayerID, drawFontBold, Brushes.Red, (s + drawx) - drawx * ((Player_idrow.Item(9) + Player_idrow.Item(10)) / myedonum) - plotOffset.X, (s + drawx) - drawx * (Player_idrow.Item(2) / numofnotes) - plotOffset.Y - 4)
+                        e.Graphics.DrawString(PlayerID, drawFontBold, Brushes.Red, (s + drawx) - drawx * ((rankingRow.Item(9) + rankingRow.Item(10)) / totalNotes) - plotOffset.X, (s + drawx) - drawx * (rankingRow.Item(2) / maxExScore) - plotOffset.Y - 4)
                     ElseIf PlayerID = DataGrid3.Item(DataGrid3.CurrentRowIndex, 1) Then
-                        e.Graphics.DrawString(PlayerID, drawFontBold, Brushes.Blue, (s + drawx) - drawx * ((Player_idrow.Item(9) + Player_idrow.Item(10)) / myedonum) - plotOffset.X, (s + drawx) - drawx * (Player_idrow.Item(2) / numofnotes) - plotOffset.Y - 4)
+                        e.Graphics.DrawString(PlayerID, drawFontBold, Brushes.Blue, (s + drawx) - drawx * ((rankingRow.Item(9) + rankingRow.Item(10)) / totalNotes) - plotOffset.X, (s + drawx) - drawx * (rankingRow.Item(2) / maxExScore) - plotOffset.Y - 4)
                     Else
-                        e.Graphics.DrawString(PlayerID, drawFont, Brushes.Black, (s + drawx) - drawx * ((Player_idrow.Item(9) + Player_idrow.Item(10)) / myedonum) - plotOffset.X, (s + drawx) - drawx * (Player_idrow.Item(2) / numofnotes) - plotOffset.Y - 4)
+                        e.Graphics.DrawString(PlayerID, drawFont, Brushes.Black, (s + drawx) - drawx * ((rankingRow.Item(9) + rankingRow.Item(10)) / totalNotes) - plotOffset.X, (s + drawx) - drawx * (rankingRow.Item(2) / maxExScore) - plotOffset.Y - 4)
                     End If
                 Next
 
