@@ -48,7 +48,7 @@ Partial Public Class frmMain
     Private Function GetRivalScore(ByVal LRHash As String, _
         ByRef Rivals As ArrayList, ByVal DiffMode As Integer, ByVal UpdateMode As Boolean) As BmsScore
         Dim strRankingScoreDat As String
-        Dim strHtmlData As String
+        Dim strRankingUrl As String
         Dim aryRivalScores As New ArrayList
         Dim RivalScore As New BmsScore
         Dim score As BmsScore
@@ -56,11 +56,11 @@ Partial Public Class frmMain
         strRankingScoreDat = RankingScoreDir & LRHash & ".dat"
         ' The ranking URL is built as the first setting, the hash, the second setting, then the
         ' player ID.
-        strHtmlData = My.Settings.LunaticRaveIR & LRHash & My.Settings.LunaticRaveIR2 & txtPlayerID.Text
+        strRankingUrl = My.Settings.LunaticRaveIR & LRHash & My.Settings.LunaticRaveIR2 & txtPlayerID.Text
 
         If UpdateMode Then
             '強制更新なら
-            aryRivalScores = LunaticRaveIrToMemory(strHtmlData)
+            aryRivalScores = LunaticRaveIrToMemory(strRankingUrl)
             ' A forced update overwrites the cache with whatever was fetched, unless the fetch failed.
             Save_BmsScore(strRankingScoreDat, aryRivalScores)
         Else
@@ -70,7 +70,7 @@ Partial Public Class frmMain
                 aryRivalScores = Load_BmsScore(strRankingScoreDat)
             Else
                 'キャッシュ無し
-                aryRivalScores = LunaticRaveIrToMemory(strHtmlData)
+                aryRivalScores = LunaticRaveIrToMemory(strRankingUrl)
                 ' An empty fetch is not written here, so the next call fetches again instead of
                 ' reading an empty cache.
                 If aryRivalScores IsNot Nothing AndAlso aryRivalScores.Count > 0 Then Save_BmsScore(strRankingScoreDat, aryRivalScores)
@@ -238,32 +238,32 @@ Partial Public Class frmMain
         Dim intRanking As Integer = 999                 '5桁目以降の自分のスコアランキング(表示用)
         Dim intCurrentRow As Integer = 0                '現在処理中の行番号
         Dim strRankingScoreDat As String                'スコアキャッシュデータの保管場所
-        Dim strHtmlData As String                       'ランキングデータのURL
-        Dim aryMyBestScores As New ArrayList            'スコアデータから抽出された最新のデータの保管先
+        Dim strRankingUrl As String                     'ランキングデータのURL
+        Dim aryRankingScores As New ArrayList           'スコアデータから抽出された最新のデータの保管先
         Dim myBestscore As BmsScore                     '各行のスコアデータ(一時保管先)
         Dim NewRecord As DataRow                        'データテーブルの新しいレコード(一時保管先)
 
         strRankingScoreDat = RankingScoreDir & LRHash & ".dat"
-        strHtmlData = My.Settings.LunaticRaveIR & LRHash & My.Settings.LunaticRaveIR2 & txtPlayerID.Text
+        strRankingUrl = My.Settings.LunaticRaveIR & LRHash & My.Settings.LunaticRaveIR2 & txtPlayerID.Text
 
         If UpdateMode Then
             '強制更新なら
-            aryMyBestScores = LunaticRaveIrToMemory(strHtmlData)
-            Save_BmsScore(strRankingScoreDat, aryMyBestScores)
+            aryRankingScores = LunaticRaveIrToMemory(strRankingUrl)
+            Save_BmsScore(strRankingScoreDat, aryRankingScores)
         Else
             'キャッシュファイル有無&ソート順の確認
             If File.Exists(strRankingScoreDat) Then
                 'キャッシュあり
-                aryMyBestScores = Load_BmsScore(strRankingScoreDat)
+                aryRankingScores = Load_BmsScore(strRankingScoreDat)
             Else
                 'キャッシュ無し
-                aryMyBestScores = LunaticRaveIrToMemory(strHtmlData)
-                Save_BmsScore(strRankingScoreDat, aryMyBestScores)
+                aryRankingScores = LunaticRaveIrToMemory(strRankingUrl)
+                Save_BmsScore(strRankingScoreDat, aryRankingScores)
             End If
         End If
-        If aryMyBestScores Is Nothing Then aryMyBestScores = New ArrayList
+        If aryRankingScores Is Nothing Then aryRankingScores = New ArrayList
 
-        For Each myBestscore In aryMyBestScores
+        For Each myBestscore In aryRankingScores
             NewRecord = ViewDataSet.Tables(0).NewRow()
             '自分のスコアかチェック
             If myBestscore.player = txtPlayerID.Text Then
@@ -290,7 +290,7 @@ Partial Public Class frmMain
             ' The value is taken before the counter moves on, so it never reaches 100. With 4 rows
             ' it shows 0, 25, 50 and 75. An empty list skips the loop, so there is no division by
             ' zero.
-            ProgressBar1.Value = CType(intCurrentRow * 100 / aryMyBestScores.Count, Integer)
+            ProgressBar1.Value = CType(intCurrentRow * 100 / aryRankingScores.Count, Integer)
             ProgressBar1.Refresh()
             intCurrentRow += 1
         Next
