@@ -333,21 +333,21 @@ Partial Public Class frmMain
 #Region "ツリーノード展開・収束"
 
     Private Sub TreeBmsGroupList_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles TreeBmsGroupList.MouseDown
-        Dim trav As TreeNode
+        Dim node As TreeNode
 
-        trav = TreeBmsGroupList.GetNodeAt(e.X, e.Y)
-        If Not (trav Is Nothing) Then
+        node = TreeBmsGroupList.GetNodeAt(e.X, e.Y)
+        If Not (node Is Nothing) Then
             ' A mouse press anywhere on a top-level node toggles it open or closed. Child nodes
             ' are left to the tree's own handling.
-            If trav.Parent Is Nothing Then
-                If trav.IsExpanded Then
-                    trav.Collapse()
-                    trav.SelectedImageIndex = 0
-                    trav.ImageIndex = 0
+            If node.Parent Is Nothing Then
+                If node.IsExpanded Then
+                    node.Collapse()
+                    node.SelectedImageIndex = 0
+                    node.ImageIndex = 0
                 Else
-                    trav.Expand()
-                    trav.ImageIndex = 1
-                    trav.SelectedImageIndex = 1
+                    node.Expand()
+                    node.ImageIndex = 1
+                    node.SelectedImageIndex = 1
                 End If
             End If
         End If
@@ -413,10 +413,10 @@ Partial Public Class frmMain
     Private Sub pctRankingGraph_MouseWheel(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles pctRankingGraph.MouseWheel
         ' The previous scale is the divisor below, so m_PlotScale must already be nonzero when the
         ' first wheel event arrives.
-        Dim Scale As Double
+        Dim PrevScale As Double
 
         ' 現在のスケールを保持
-        Scale = m_PlotScale
+        PrevScale = m_PlotScale
 
         ' 拡大率の算出
         If e.Delta > 0 Then
@@ -431,8 +431,8 @@ Partial Public Class frmMain
         If m_PlotScale > 8 Then m_PlotScale = 8
 
         ' 現在のP2からの変換
-        m_pntPlot.X = CInt(m_pntPlot.X / (Scale ^ 2) * (m_PlotScale ^ 2))
-        m_pntPlot.Y = CInt(m_pntPlot.Y / (Scale ^ 2) * (m_PlotScale ^ 2))
+        m_pntPlot.X = CInt(m_pntPlot.X / (PrevScale ^ 2) * (m_PlotScale ^ 2))
+        m_pntPlot.Y = CInt(m_pntPlot.Y / (PrevScale ^ 2) * (m_PlotScale ^ 2))
 
         ' 描画
         If radioViewRivalGraph3.Checked Then

@@ -91,7 +91,6 @@ Partial Public Class frmMain
 
 #Region " LunaticRaveのリスト読み取り&アップデート "
     Private Function ListToMemory(ByVal url As String, ByVal node_no As Integer) As Integer
-        Dim ReadCount As Integer = 0
         Dim listDataList As New System.Collections.ArrayList
         Dim FileNo As Integer
         Dim HtmlRecords() As String
@@ -241,12 +240,12 @@ Partial Public Class frmMain
         Dim URL As String
         Dim listDataList As System.Collections.ArrayList
         Dim dr As DataRow
-        Dim rSelect As BmsScore
+        Dim rBlank As BmsScore
         Dim rMyScore As BmsScore
 
         listDataList = Load_ListData(FileName)
-        rSelect = New BmsScore
-        rSelect.comment = ""
+        rBlank = New BmsScore
+        rBlank.comment = ""
 
         For Each lstData As ListData In listDataList
             lstScore = Nothing
@@ -274,7 +273,7 @@ Partial Public Class frmMain
 
             ' If the player is not found, the blank record stands in. If the player appears more
             ' than once, the last entry wins.
-            rMyScore = rSelect
+            rMyScore = rBlank
             If lstScore IsNot Nothing Then
                 If lstScore.Count > 0 Then
                     For Each rScore As BmsScore In lstScore
@@ -292,7 +291,7 @@ Partial Public Class frmMain
             Else
                 '対戦モード
                 For Each rivalStatus As VsRivalStatus In m_VsRivalStatus
-                    rivalStatus.Score(0) = rSelect 'スコアクリア
+                    rivalStatus.Score(0) = rBlank 'スコアクリア
                 Next
                 Dim rRivalScore As BmsScore = GetRivalScore(lstData.No, m_VsRivalStatus, cmbRivalDiff.SelectedIndex, UpdateMode)   '仮常態のスコアリストセット
                 For Each rivalStatus As VsRivalStatus In m_VsRivalStatus

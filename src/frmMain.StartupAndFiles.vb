@@ -137,27 +137,27 @@ Partial Public Class frmMain
         ' never downloaded by this menu item.
         AlllistDatas = Load_ListData(GroupDirHead & m_GroupList(0).No & "\\" & ListFileName)
 
-        For Each listData1 As ListData In AlllistDatas
+        For Each tableData As ListData In AlllistDatas
             ' i is counted from zero, so the label reads "Reading 0/N" for the first table and
             ' "Reading N-1/N" for the last.
             Me.lblState.Text = "Reading " & i & "/" & AlllistDatas.Count
             Me.lblState.Refresh()
-            strFileName = GroupDirHead & m_GroupList(0).No & "\\" & listData1.No & ".dat"
+            strFileName = GroupDirHead & m_GroupList(0).No & "\\" & tableData.No & ".dat"
 
             listDatas = Load_ListData(strFileName)
 
             j = 0
-            For Each listData2 As ListData In listDatas
+            For Each songData As ListData In listDatas
 
-                Me.lblStateInfo.Text = listData2.Name
+                Me.lblStateInfo.Text = songData.Name
                 Me.lblStateInfo.Refresh()
 
                 ' The request address is the first setting, the song number, the second setting
                 ' and the player ID, joined in that order.
-                BmsScores = LunaticRaveIrToMemory(My.Settings.LunaticRaveIR & listData2.No & My.Settings.LunaticRaveIR2 & txtPlayerID.Text)
+                BmsScores = LunaticRaveIrToMemory(My.Settings.LunaticRaveIR & songData.No & My.Settings.LunaticRaveIR2 & txtPlayerID.Text)
                 ' Each song's ranking overwrites the file named after its number, so a song listed
                 ' in several tables is saved once per listing.
-                Call Save_BmsScore(RankingScoreDir & listData2.No & ".dat", BmsScores)
+                Call Save_BmsScore(RankingScoreDir & songData.No & ".dat", BmsScores)
                 ' j is raised after this line, so the bar stops short of 100. For example, with 3
                 ' songs it shows 0, 33 and 67. An empty table skips the loop, so the division
                 ' never sees a zero count.
@@ -189,7 +189,7 @@ Partial Public Class frmMain
         Dim bufRankingViewVisible As New System.Text.StringBuilder(1024)
 
         Dim listDatas As ArrayList
-        Dim listData, listData2 As ListData
+        Dim groupData, tableData As ListData
 
         '*************************************************************************
         'iniファイルの初期設定が行われていないフィールドを初期化 
@@ -235,13 +235,13 @@ Partial Public Class frmMain
         i = 0
         ' Nodes(i) assumes the tree is empty before this loop, so that node i matches group i of
         ' m_GroupList.
-        For Each listData In m_GroupList
+        For Each groupData In m_GroupList
 
-            TreeBmsGroupList.Nodes.Add(listData.Name)
+            TreeBmsGroupList.Nodes.Add(groupData.Name)
             TreeBmsGroupList.Nodes(i).ImageIndex = 0
             TreeBmsGroupList.Nodes(i).SelectedImageIndex = 1
 
-            listDatas = Load_ListData(GroupDirHead & listData.No & "\\" & ListFileName)
+            listDatas = Load_ListData(GroupDirHead & groupData.No & "\\" & ListFileName)
 
             '全体表示ノードの挿入
             TreeBmsGroupList.Nodes(i).Nodes.Add("*All")
@@ -252,10 +252,10 @@ Partial Public Class frmMain
             TreeBmsGroupList.Nodes(i).Nodes(0).SelectedImageIndex = 2
 
             j = 0
-            For Each listData2 In listDatas
-                TreeBmsGroupList.Nodes(i).Nodes.Add(listData2.Name)
+            For Each tableData In listDatas
+                TreeBmsGroupList.Nodes(i).Nodes.Add(tableData.Name)
                 ' The table node's Tag is the path of its song list file.
-                TreeBmsGroupList.Nodes(i).Nodes(j + 1).Tag = GroupDirHead & listData.No & "\\" & listData2.No & ".dat"
+                TreeBmsGroupList.Nodes(i).Nodes(j + 1).Tag = GroupDirHead & groupData.No & "\\" & tableData.No & ".dat"
                 TreeBmsGroupList.Nodes(i).Nodes(j + 1).ImageIndex = 2
                 TreeBmsGroupList.Nodes(i).Nodes(j + 1).SelectedImageIndex = 2
                 j = j + 1
